@@ -1,0 +1,396 @@
+#Region "Imports"
+Imports System.IO
+Imports ZedGraph
+Imports App.Text
+#End Region
+
+Namespace LPM_Interface
+
+
+    Partial Public Class LPM_Interface
+        Inherits System.Windows.Forms.Form
+#Region "Member Variables"
+
+#End Region
+
+#Region " Controls "
+
+#End Region
+
+#Region "Serial Port Communications Functions"
+
+#Region " Implementation of Menu Bar "
+
+        ''' <summary>
+        ''' Checks only the menu item whose caption matches the rate, stores the rate in the user's
+        ''' settings so it survives restarts, then applies it to the port.
+        ''' </summary>
+        Private Sub SetBaudRate(ByVal portSet As String)
+            For Each item As Object In SaveMenuItem.DropDownItems
+                If item.Text = portSet Then
+                    item.Checked = True
+                Else
+                    item.Checked = False
+                End If
+            Next
+            _BaudRate = portSet
+            SaveSetting(Application.ProductName, "Settings", "BaudRate", _BaudRate)
+            ' Close the current port, if it is open
+            If _commManager.IsOpen Then
+                _commManager.ClosePort()
+                _commManager.BaudRate = Me._BaudRate
+                _commManager.OpenPort()
+            Else
+                _commManager.BaudRate = Me._BaudRate
+            End If
+        End Sub
+
+#End Region
+
+#Region " Port Sellection Call Back Functions "
+
+        '*****************************************************************************
+        '* Common Call Back functions for validating and formating sellected options *
+        '*****************************************************************************
+        Private Sub OnBaudRateClicked(ByVal sender As Object, ByVal e As EventArgs) Handles BaudRateItem1.Click, BaudRateItem2.Click, BaudRateItem3.Click, BaudRateItem4.Click, BaudRateItem5.Click, BaudRateItem6.Click
+            ' The clicked item's caption is passed as the rate, so each baud-rate caption must be
+            ' exactly the value the port expects.
+            SetBaudRate(sender.Text)
+
+        End Sub
+
+#End Region
+
+#End Region
+
+#Region " Graph Functions "
+
+        '************************************************************************
+        '* Common Graph Call Back Functions for formatting graphing options     *
+        '************************************************************************      
+        Private Sub OnContextMenuOpening(ByVal control As ZedGraphControl, _
+                                         ByVal menuStrip As ContextMenuStrip, _
+                                         ByVal mousePt As Point, _
+                                         ByVal objState As ZedGraphControl.ContextMenuObjectState) _
+                                         Handles GraphControl.ContextMenuBuilder
+            ' This runs every time the menu opens, so the Auto Scale check mark always matches the
+            ' current _fullRange.
+            Dim menuAutoScale As ToolStripMenuItem
+            Dim item As ToolStripMenuItem
+            ' Built-in ZedGraph items are matched by their Tag; a tag not listed here stays as
+            ' ZedGraph built it.
+            For Each item In menuStrip.Items
+                Select Case item.Tag
+                    Case "show_val"
+                        item.Visible = False
+                        item.Enabled = False
+                    Case "set_scale"
+                        item.Visible = False
+                        item.Enabled = False
+                    Case "set_scalenofull"
+                        item.Visible = False
+                        item.Enabled = False
+                    Case "unzoom"
+                        item.Visible = False
+                        item.Enabled = False
+                    Case "select_all"
+                        item.Text = "Select &All"
+                    Case "copy"
+                        item.Enabled = False
+                        item.Visible = False
+                End Select
+            Next
+            menuAutoScale = New ToolStripMenuItem("&Auto Scale", FileMenuItem.Image, New EventHandler(AddressOf ToggleFullRange))
+            menuAutoScale.Name = "&Auto Scale"
+            menuAutoScale.Tag = "autoscale"
+            menuAutoScale.Text = "&Auto Scale"
+            menuAutoScale.Checked = _fullRange
+            Dim x As Integer = menuStrip.Items.Add(menuAutoScale)
+
+        End Sub
+
+        ''' <summary>
+        ''' With no points loaded the axis is left unchanged.
+        ''' </summary>
+        Private Sub UpdateXAxisRange()
+            If _dataPoints.Count > 0 Then
+                Dim xMax As Double
+                Dim xMin As Double
+                If _fullRange Then
+                    xMin = _dataPoints(0).X
+                    xMax = _dataPoints(_dataPoints.Count - 1).X
+                Else
+                    ' Windowed view is nPoints/5 wide and ends at the current axis maximum, e.g.
+                    ' nPoints = 1000 and Max = 800 gives Min = 600. The division is floating
+                    ' point, so 1003 points give a 200.6 width.
+                    xMin = Math.Max(0, _graphPane.XAxis.Scale.Max - nPoints / 5)
+                    xMax = Math.Max(nPoints / 5, _dataPoints(_dataPoints.Count - 1).X)
+                End If
+                _graphPane.XAxis.Scale.Min = xMin
+                _graphPane.XAxis.Scale.Max = xMax
+                GraphControl.AxisChange()
+                GraphControl.Invalidate()
+            End If
+        End Sub
+
+        Private Sub ToggleFullRange()
+            _fullRange = Not _fullRange
+            UpdateXAxisRange()
+        End Sub
+
+#End Region
+
+#Region " Event Handlers for Control Panel Buttons "
+
+        ''' <summary>
+        ''' Ctrl+B starts the key sequence. Each later key must match the next character of a code
+        ''' built from today's date; a full match toggles the service tools, and any mismatch
+        ''' restarts the sequence and lets the key through.
+        ''' </summary>
+        Private Overloads Sub OnKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles GraphControl.KeyPress
+            Dim isControl As Boolean = Char.IsControl(e.KeyChar)
+
+            Dim charcode As Integer = Asc(e.KeyChar)
+
+            Dim c As Char = Chr(charcode)
+            ' A Ctrl+letter key arrives as code 1 to 26, so adding 96 maps it to its lowercase
+            ' letter, e.g. Ctrl+B (2) becomes "b".
+            Dim d As Char = Chr(charcode + 96)
+            Dim secretcode As String = "b" + Format((Now.Month * Now.Day) + 1233, "")
+            ' Keys are swallowed while the sequence is in progress; only a mismatch or a key
+            ' outside it is handed back.
+            e.Handled = True
+            If _channelSelection > 0 Then
+                If _channelSelection > 7 Then
+                    d = c
+                End If
+                If d = secretcode.Chars(_channelSelection) Then
+                    _channelSelection += 1
+                    If _channelSelection = secretcode.Length Then
+                        SetToolsVisible(Not _isMeterMode)
+                        _channelSelection = 0
+                    End If
+                Else
+                    _channelSelection = 0 'restart
+                    e.Handled = False
+                End If
+            ElseIf isControl Then
+                Select Case (d)
+                    Case "b"c
+                        _channelSelection = 1
+                    Case Else
+                        e.Handled = False
+                End Select
+            End If
+
+        End Sub
+
+        Private Sub SetToolsVisible(ByVal value As Boolean)
+
+            _isMeterMode = value
+            SaveMenuItem.Visible = _isMeterMode
+            ValueLabel.Visible = _isMeterMode
+            StatusLabel.Visible = _isMeterMode
+            ' Beeps only before the form has finished initializing.
+            If Not _isInitialized Then Beep()
+        End Sub
+
+
+        Private Sub OnToolsToggleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ValueLabel.DoubleClick
+            SetToolsVisible(Not _isMeterMode)
+
+        End Sub
+
+#End Region
+
+#Region " File Handling "
+
+        ''' <summary>
+        ''' On cancel, returns False and leaves sourceFile empty.
+        ''' </summary>
+        Private Function ShowOpenDialog(ByRef sourceFile As String) As Boolean
+            sourceFile = ""
+            Dim rc As Boolean = False
+
+            InputFileDialog.Title = "Select File Containing Integration Data"
+            InputFileDialog.Filter = "sd-card binary (*.txt)|*.txt"
+            InputFileDialog.AddExtension = True
+            InputFileDialog.DefaultExt = ".txt"
+            InputFileDialog.FileName = "summer.txt"
+
+
+            If InputFileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                sourceFile = InputFileDialog.FileName
+                rc = True
+            End If
+
+            Return rc
+        End Function
+
+        Private Sub LoadData(ByVal sourceFile)
+            ' Show graph on screen
+
+            Me.InputTextBox.Text = Path.GetFileNameWithoutExtension(sourceFile)
+
+            ButtonOne.Enabled = False
+            Dim fso As Object = CreateObject("Scripting.FileSystemObject")
+
+            ' Mode 1 opens for reading; True creates the file if it does not exist.
+            Dim r As Object = fso.OpenTextFile(sourceFile, 1, True)
+
+
+            ' SplitTokens fills these slots; rows need tokens at indexes 1, 2 and 3 to give data,
+            ' aux and X values.
+            Dim parts(10) As String
+
+            ' First pass only counts rows whose second token is numeric; the second pass uses the
+            ' same test, so nPoints equals the number of points added.
+            nPoints = 0
+            While Not r.AtEndOfStream
+                Dim line As String = r.ReadLine
+                If TextCodec.SplitTokens(line, parts) > 1 Then
+                    If (IsNumeric(parts(1))) Then
+                        nPoints = nPoints + 1
+                    End If
+                End If
+            End While
+
+            r.Close()
+
+            _dataPoints.Clear()
+            _averagePoints.Clear()
+            _maxPoints.Clear()
+            _auxPoints.Clear()
+
+            Dim i As Integer = 0
+
+            r = fso.OpenTextFile(sourceFile, 1, True)
+            While Not r.AtEndOfStream
+
+                Dim line As String = r.ReadLine
+                If TextCodec.SplitTokens(line, parts) > 1 Then
+                    If (IsNumeric(parts(1))) Then
+                        ' Val gives 0 for a missing or non-numeric token, so such a column plots
+                        ' as 0 rather than failing.
+                        _dataPoints.Add(Val(parts(1)), Val(parts(2)))
+                        _auxPoints.Add(Val(parts(1)), Val(parts(3)))
+                        i = i + 1
+                    End If
+                End If
+            End While
+            r.Close()
+            Dim totalCounts As Integer = 0
+            Dim numCounts As Integer = 1
+            Dim maxCount As Integer = 0
+            Dim count2 As Integer
+
+            For j As Integer = 0 To (Me.nPoints) - 1
+                ' CInt rounds to the nearest integer, with halves going to the even value.
+                count2 = CInt((_dataPoints.Item(j)).Y)
+                ' maxCount starts at 0, so the peak shown is never below 0.
+                If (count2 > maxCount) Then
+                    maxCount = count2
+                End If
+                ' Zero and negative readings are left out of the average.
+                If (count2 > 0) Then
+                    totalCounts = totalCounts + count2
+                    numCounts = numCounts + 1
+                End If
+            Next j
+            Dim meancount As Double = totalCounts / numCounts
+
+            ' Average and peak are drawn as two-point lines spanning the first to last X. At least
+            ' one data row is needed; with none, Item(0) raises an exception.
+            _averagePoints.Add((_dataPoints.Item(0)).X, meancount)
+            _averagePoints.Add((_dataPoints.Item(Me.nPoints - 1)).X, meancount)
+
+            _maxPoints.Add((_dataPoints.Item(0)).X, maxCount)
+            _maxPoints.Add((_dataPoints.Item((Me.nPoints - 1))).X, maxCount)
+
+            TextBoxThree.Text = Format(meancount, "1.##")
+
+            TextBoxTwo.Text = Format(maxCount, "")
+
+            _graphPane.XAxis.Scale.Min = (_dataPoints.Item(0)).X
+            _graphPane.XAxis.Scale.Max = (_dataPoints.Item((Me.nPoints - 1))).X
+
+            _graphPane.YAxis.Scale.Min = 0
+            _graphPane.YAxis.Scale.MaxAuto = True
+            DigitDisplay.Value = maxCount
+
+            Me.GraphControl.AxisChange()
+
+            GraphControl.Invalidate()
+
+        End Sub
+
+        ''' <summary>
+        ''' Returns an empty string when the dialog is cancelled.
+        ''' </summary>
+        Private Function ShowSaveDialog() As String
+            Dim SaveImage As SaveFileDialog = Me.SaveDialog
+            SaveImage.FileName = Me.InputTextBox.Text
+            SaveImage.Title = "Save Graph As..."
+            SaveImage.Filter = "PNG image (*.png)|*.png"
+            SaveImage.AddExtension = True
+            SaveImage.DefaultExt = ".bmp"
+            SaveImage.OverwritePrompt = True
+
+            Dim bitmapFileName As String
+            If SaveImage.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+                bitmapFileName = ""
+            Else
+                bitmapFileName = SaveImage.FileName
+                SaveImage = Nothing
+            End If
+            Return bitmapFileName
+        End Function
+
+        Protected Sub DoSaveAs()
+            Dim bitmapFileName As String = ShowSaveDialog()
+
+            If bitmapFileName = "" Then
+                Return
+            End If
+
+            ' The bitmap takes PlotPanel's size; PanelSecondary is then drawn into the same image.
+            Dim plotImage As New Bitmap(PlotPanel.ClientRectangle.Width, PlotPanel.ClientRectangle.Height)
+
+            Me.PlotPanel.DrawToBitmap(plotImage, PlotPanel.ClientRectangle)
+
+            ' PanelSecondary is placed at its offset inside PanelMain so it lands where it sits on
+            ' screen.
+            Dim dashRect As New Rectangle(PanelSecondary.Left, PanelMain.Top + PanelSecondary.Top, _
+                                          PanelSecondary.Width, PanelSecondary.Height)
+            PanelSecondary.DrawToBitmap(plotImage, dashRect)
+
+            Dim extension As String = Path.GetExtension(bitmapFileName)
+            ' The match is case-sensitive, and an extension not listed here (e.g. ".PNG" or
+            ' ".jpg") writes no file.
+            Select Case (extension)
+                Case ".bmp"
+                    plotImage.Save(bitmapFileName, System.Drawing.Imaging.ImageFormat.Bmp)
+                Case ".emf"
+                    plotImage.Save(bitmapFileName, System.Drawing.Imaging.ImageFormat.Emf)
+                Case ".gif"
+                    plotImage.Save(bitmapFileName, System.Drawing.Imaging.ImageFormat.Gif)
+                Case ".jpeg"
+                    plotImage.Save(bitmapFileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+                Case ".png"
+                    plotImage.Save(bitmapFileName, System.Drawing.Imaging.ImageFormat.Png)
+                Case ".tiff"
+                    plotImage.Save(bitmapFileName, System.Drawing.Imaging.ImageFormat.Tiff)
+            End Select
+
+        End Sub
+
+#End Region
+
+
+        Private Sub OnHelpClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpItem.Click
+
+            Help.ShowHelp(Me.ButtonOne, "lanrotro_manual.pdf")
+        End Sub
+    End Class
+
+End Namespace
