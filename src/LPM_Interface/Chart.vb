@@ -1013,6 +1013,14 @@ Public Class Chart
 
     End Sub
 
+    ''' <summary>
+    ''' The text shown for point iPt of a curve: its time and its power, in the axes' units.
+    ''' </summary>
+    Private Function zg1_PointValueEvent(ByVal sender As ZedGraph.ZedGraphControl, ByVal pane As ZedGraph.GraphPane, ByVal curve As ZedGraph.CurveItem, ByVal iPt As Integer) As String
+        Dim pt As PointPair = curve(iPt)
+        Return Format(pt.X, "0.00") & " min, " & Format(pt.Y, "#,##0.000") & " uW"
+    End Function
+
     Private Sub ContextMenuPageSetup(ByVal sender As System.Object, ByVal e As System.EventArgs)
         DoPrintPreview()
     End Sub

@@ -15,7 +15,7 @@ Partial Public Class LPM_Interface
     Friend WithEvents StatusLabel As System.Windows.Forms.Label
     Friend WithEvents LogoBox As System.Windows.Forms.PictureBox
     Friend WithEvents GraphControl As ZedGraph.ZedGraphControl
-    Friend WithEvents PrintDialog As System.Windows.Forms.PrintDialog
+    Friend PrintDialog As System.Windows.Forms.PrintDialog
     Friend WithEvents PrintJobDocument As System.Drawing.Printing.PrintDocument
     Friend WithEvents MarginSetupDialog As System.Windows.Forms.PageSetupDialog
     Friend WithEvents PreviewDialog As System.Windows.Forms.PrintPreviewDialog
@@ -44,27 +44,27 @@ Partial Public Class LPM_Interface
     ''' Each GetSetting returns its last argument when nothing is stored yet.
     ''' </summary>
     Private Sub LoadSettings()
-        InputTextBox.Text = GetSetting(Application.ProductName, ResourceStrings.GetString(2944), ResourceStrings.GetString(5843), ResourceStrings.GetString(5866))
+        _logFileNameTextBox.Text = GetSetting(Application.ProductName, ResourceStrings.GetString(2944), ResourceStrings.GetString(5843), ResourceStrings.GetString(5866))
         ' CBool needs Boolean text, so a stored value that is not Boolean text makes this throw.
         ' The default "False" applies only when nothing is stored.
         _isChartReady = CBool(GetSetting(Application.ProductName, ResourceStrings.GetString(2944), ResourceStrings.GetString(5901), CStr(False)))
         _BaudRate = GetSetting(Application.ProductName, ResourceStrings.GetString(2944), ResourceStrings.GetString(5916), ResourceStrings.GetString(4515))
         ' The menu check mark mirrors the restored flag.
-        MenuItemTenth.Checked = _isChartReady
+        _logAutostartMenu.Checked = _isChartReady
         ApplySettings()
         _commManager.Parity = ResourceStrings.GetString(5933)
         _commManager.StopBits = ResourceStrings.GetString(5942)
         _commManager.DataBits = ResourceStrings.GetString(5949)
         SetBaudRate(_BaudRate)
-        _graphPane = GraphControl.GraphPane
+        _graphPane = _zedGraphControl.GraphPane
         _graphPane.Chart.Fill = New Fill(System.Drawing.Color.Black)
         _graphPane.Fill = New Fill(System.Drawing.Color.Black)
         ' Pan and zoom share the left button, so only the Ctrl modifier tells them apart: a plain
         ' drag zooms and a Ctrl+drag pans. Giving both the same modifier would make them clash.
-        GraphControl.PanButtons = System.Windows.Forms.MouseButtons.Left
-        GraphControl.PanModifierKeys = System.Windows.Forms.Keys.Control
-        GraphControl.ZoomButtons = System.Windows.Forms.MouseButtons.Left
-        GraphControl.ZoomModifierKeys = System.Windows.Forms.Keys.None
+        _zedGraphControl.PanButtons = System.Windows.Forms.MouseButtons.Left
+        _zedGraphControl.PanModifierKeys = System.Windows.Forms.Keys.Control
+        _zedGraphControl.ZoomButtons = System.Windows.Forms.MouseButtons.Left
+        _zedGraphControl.ZoomModifierKeys = System.Windows.Forms.Keys.None
         _graphPane.Title.IsVisible = False
         _graphPane.XAxis.Title.Text = ResourceStrings.GetString(2882)
         Dim xTitleFont, yTitleFont, yScaleFont As FontSpec
@@ -139,6 +139,14 @@ Partial Public Class LPM_Interface
         _curve3 = _graphPane.AddCurve(ResourceStrings.GetString(2930), _maxPoints, System.Drawing.Color.Red, SymbolType.None)
         _curve3.Line.Width = 2.0F
         _curve3.Line.Style = DashStyle.DashDotDot
+    End Sub
+
+    ''' <summary>
+    ''' Applies the last port (LASTPORT): Update_COM_Ports lists the ports, checks the saved one
+    ''' and hands it to the port manager.
+    ''' </summary>
+    Private Sub ApplySettings()
+        Update_COM_Ports()
     End Sub
 End Class
 End Namespace

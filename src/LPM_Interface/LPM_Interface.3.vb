@@ -23,8 +23,8 @@ Partial Public Class LPM_Interface
         _graphPane.XAxis.Scale.Max = Int(nPoints / 5)
         _graphPane.YAxis.Scale.Max = 10
         _graphPane.XAxis.Scale.Max = 45
-        GraphControl.AxisChange()
-        GraphControl.Invalidate()
+        _zedGraphControl.AxisChange()
+        _zedGraphControl.Invalidate()
         _pointIndex = 0
         _primaryReading = 0
         _primaryMinimum = 0
@@ -39,12 +39,12 @@ Partial Public Class LPM_Interface
         _primarySum = 0
         _secondaryCount = 0
         _secondarySum = 0
-        BaudRateTrackBar.Value = 0
-        DigitDisplay.Value = "0.000"
+        _trackBar1.Value = 0
+        _sevenSegmentArray.Value = "0.000"
         _baseValue = 0
-        TextBoxFour.Text = Format(_primaryReading, "0.000")
-        TextBoxThree.Text = Format(_primaryAverage, "0.0")
-        TextBoxTwo.Text = Format(_primaryMaximum, "0.000")
+        _milliwattTextBox.Text = Format(_primaryReading, "0.000")
+        _avgTextBox.Text = Format(_primaryAverage, "0.0")
+        _maxTextBox.Text = Format(_primaryMaximum, "0.000")
         ' _baseValue was just set to 0, so the log interval is measured from the reset.
         _lastLogTime = _baseValue
         _isPrintReady = False
@@ -53,12 +53,12 @@ Partial Public Class LPM_Interface
     Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim screenBounds As Rectangle = Screen.PrimaryScreen.Bounds()
         ' Cuts the form off at the trackbar's left edge, which hides the graph to the right of it.
-        Width = BaudRateTrackBar.Left     'Width of entire form with graph invisible
+        Width = _trackBar1.Left     'Width of entire form with graph invisible
         ' Defaults to centring the form; a 1920-pixel screen and a 600-pixel form give 660.
         Left = GetSetting(Application.ProductName, My.Resources.c1f295eea76aa347c3d31394d1b02667d, Name & rcm.Get("c1dc10934edd854b0b7a38a07f8c4a6db"), (screenBounds.Width - Width) / 2)
         Top = GetSetting(Application.ProductName, My.Resources.c1f295eea76aa347c3d31394d1b02667d, Name & rcm.Get("c66c8c24ca96d58fc42818091752eb4ff"), (screenBounds.Height - Height) / 2)
-        StatusLabelOne.Text = rcm.Get("c3e8334552b9245458316ccd0ab8a9961") & My.Application.Info.Version.ToString
-        StatusLabel.Text = My.Application.Info.Version.ToString
+        _statusLabel1.Text = rcm.Get("c3e8334552b9245458316ccd0ab8a9961") & My.Application.Info.Version.ToString
+        _versionLabel.Text = My.Application.Info.Version.ToString
         LoadSettings()
         ResetGraph() 'Clear data points
         _isInitialized = False
@@ -71,22 +71,22 @@ Partial Public Class LPM_Interface
             SaveSetting(Application.ProductName, My.Resources.c1f295eea76aa347c3d31394d1b02667d, Name & rcm.Get("c1dc10934edd854b0b7a38a07f8c4a6db"), Left)
             SaveSetting(Application.ProductName, My.Resources.c1f295eea76aa347c3d31394d1b02667d, Name & rcm.Get("c66c8c24ca96d58fc42818091752eb4ff"), Top)
         End If
-        StopRecording()
+        CSV_Record_Stop()
         _commManager.ClosePort()
-        My.Forms.DataViewer.Close()
+        My.Forms.Chart.Close()
     End Sub
 
-    Private Sub OnConnectClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOne.Click
+    Private Sub OnConnectClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _runButton.Click
         ' Disabled while the port opens or closes, so a second click can't start another toggle.
-        ButtonOne.Enabled() = False
-        If ButtonOne.Text = rcm.Get("c87207b82308cf5e747650ac085870b3e") Then 'Connect to the laser power meter
+        _runButton.Enabled() = False
+        If _runButton.Text = rcm.Get("c87207b82308cf5e747650ac085870b3e") Then 'Connect to the laser power meter
             If _isRecording Then
-                ButtonThree.Text = rcm.Get("c5e608d51b244550f79a31a3e9d9cbcec")
+                _logStartButton.Text = rcm.Get("c5e608d51b244550f79a31a3e9d9cbcec")
             End If
             _commManager.OpenPort()
-            ButtonTwo.Enabled() = False
-            ButtonThree.Enabled() = False
-            ButtonOne.Text = rcm.Get("c0746980f0a4cd0ad921ce2ee0dc4ac43")
+            _resetButton.Enabled() = False
+            _logStartButton.Enabled() = False
+            _runButton.Text = rcm.Get("c0746980f0a4cd0ad921ce2ee0dc4ac43")
             ' The corrupted-message count restarts on each connect.
             _messageCount = 0
             ' The start time is only reset when the graph is empty, so reconnecting without a
@@ -94,33 +94,33 @@ Partial Public Class LPM_Interface
             If _pointIndex = 0 Then
                 _recordStartTime = _baseValue
             End If
-            UpdateTimer.Enabled() = True
-            DigitDisplay.ColorLight() = Color.LimeGreen
-            StatusLabelOne.Text = rcm.Get("cca803d7a650b235190d880568e49d0cc")
+            _refreshTimer.Enabled() = True
+            _sevenSegmentArray.ColorLight() = Color.LimeGreen
+            _statusLabel1.Text = rcm.Get("cca803d7a650b235190d880568e49d0cc")
         Else    'Disconnect from the laser power meter
             _commManager.ClosePort()
-            UpdateTimer.Enabled() = False
-            ButtonOne.Text = rcm.Get("c87207b82308cf5e747650ac085870b3e")
-            ToolProgressBar.Value() = 0
-            DigitDisplay.ColorLight() = Color.Red
-            StatusLabelOne.Text = rcm.Get("c7abec77549025230438eead0391cff3d")
-            ButtonTwo.Enabled() = True
-            ButtonThree.Enabled() = True
+            _refreshTimer.Enabled() = False
+            _runButton.Text = rcm.Get("c87207b82308cf5e747650ac085870b3e")
+            _progressBar1.Value() = 0
+            _sevenSegmentArray.ColorLight() = Color.Red
+            _statusLabel1.Text = rcm.Get("c7abec77549025230438eead0391cff3d")
+            _resetButton.Enabled() = True
+            _logStartButton.Enabled() = True
         End If
-        ButtonOne.Enabled() = True
+        _runButton.Enabled() = True
     End Sub
 
     'Set all variables to 0 and clear the graph.
-    Private Sub OnResetClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonTwo.Click
+    Private Sub OnResetClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _resetButton.Click
         ResetGraph() 'Clear the points
-        StatusLabelOne.Text = rcm.Get("c588247f1ea9e3ab35d347d098d99c926")
+        _statusLabel1.Text = rcm.Get("c588247f1ea9e3ab35d347d098d99c926")
         If _isRecording Then
-            StopRecording()
+            CSV_Record_Stop()
             _isRecording = False
-            ButtonThree.Text = rcm.Get("c92f2dedd43381a1daf7d85d89871a3a0")
-            ButtonThree.Enabled() = True
+            _logStartButton.Text = rcm.Get("c92f2dedd43381a1daf7d85d89871a3a0")
+            _logStartButton.Enabled() = True
         End If
-        ButtonOne.Enabled = True
+        _runButton.Enabled = True
     End Sub
 
     'Add data points to the graph and update the labels
@@ -128,15 +128,15 @@ Partial Public Class LPM_Interface
         ' Assumes five points per second, matching a 200 ms timer; point 12 plots at 2.4 s
         ' whatever the real interval is.
         Dim elapsedTime As Double = _pointIndex / 5
-        TextBoxFour.Text = Format(reading, "0.000")   'Update current power
+        _milliwattTextBox.Text = Format(reading, "0.000")   'Update current power
         'Update average power
         If average < 100 Then
-            TextBoxThree.Text = Format(average, "0.0")
+            _avgTextBox.Text = Format(average, "0.0")
         Else
-            TextBoxThree.Text = Format(average, "0.000")
+            _avgTextBox.Text = Format(average, "0.000")
         End If
         'Update max power
-        TextBoxTwo.Text = Format(maximum, "0.000")
+        _maxTextBox.Text = Format(maximum, "0.000")
 
         'Update all graphical data 
         _dataPoints.Add(elapsedTime, reading)
@@ -160,11 +160,11 @@ Partial Public Class LPM_Interface
         End If
 
         'Plot the data in the data viewer window
-        If My.Forms.DataViewer.Visible Then
-            My.Forms.DataViewer.PlotmW(_dataPoints)
-            My.Forms.DataViewer.PlotAvg(_averagePoints)
-            My.Forms.DataViewer.PlotMax(_maxPoints)
-            My.Forms.DataViewer.PlotRefresh()
+        If My.Forms.Chart.Visible Then
+            My.Forms.Chart.PlotmW(_dataPoints)
+            My.Forms.Chart.PlotAvg(_averagePoints)
+            My.Forms.Chart.PlotMax(_maxPoints)
+            My.Forms.Chart.PlotRefresh()
         End If
         _pointIndex += 1
     End Sub
@@ -180,8 +180,8 @@ Partial Public Class LPM_Interface
         '*********************************************************************
         'Get the data from the laser power meter or a simulation
         '*********************************************************************
-        If SettingsMenuItem.Checked() Then
-            simulatedValue = BaudRateTrackBar.Value
+        If _testModeMenu.Checked() Then
+            simulatedValue = _trackBar1.Value
             If Not _hasFirstChannel Then
                 _primaryReading = simulatedValue
                 _secondaryReading = 0
@@ -199,7 +199,7 @@ Partial Public Class LPM_Interface
             ' An empty reply skips the whole sample, but time has already advanced in the tick
             ' handler.
             If String.IsNullOrEmpty(reply) Then    'Make sure we got a valid reply
-                StatusLabelOne.Text = rcm.Get("c513803bc36a857e6c5557795be6d7e3a")
+                _statusLabel1.Text = rcm.Get("c513803bc36a857e6c5557795be6d7e3a")
                 Exit Sub
             End If
             '*********************************************************************
@@ -210,10 +210,10 @@ Partial Public Class LPM_Interface
             ' statistics and the plot unchanged for this tick.
             If tokenCount < 2 Then 'Make sure we've received a complete message
                 _messageCount += 1
-                StatusLabelOne.Text = rcm.Get("c87019742b212a4c9a60fbb2a8b674e73") & Format(reply.Length, "") & rcm.Get("cd6ece8c33531f631f71681065f21103d") & reply & rcm.Get("cf3c3857d4821d25e7788598b159d5641") & Format(_messageCount, "")
+                _statusLabel1.Text = rcm.Get("c87019742b212a4c9a60fbb2a8b674e73") & Format(reply.Length, "") & rcm.Get("cd6ece8c33531f631f71681065f21103d") & reply & rcm.Get("cf3c3857d4821d25e7788598b159d5641") & Format(_messageCount, "")
                 Exit Sub
             Else
-                StatusLabelOne.Text = rcm.Get("ccab31bc5b9fed6f450372de6c818959f") & Format(reply.Length, "") & rcm.Get("cd6ece8c33531f631f71681065f21103d") & reply & rcm.Get("cf3c3857d4821d25e7788598b159d5641") & Format(_messageCount, "")
+                _statusLabel1.Text = rcm.Get("ccab31bc5b9fed6f450372de6c818959f") & Format(reply.Length, "") & rcm.Get("cd6ece8c33531f631f71681065f21103d") & reply & rcm.Get("cf3c3857d4821d25e7788598b159d5641") & Format(_messageCount, "")
             End If
             '*********************************************************************
             'Examine the data 
@@ -221,15 +221,15 @@ Partial Public Class LPM_Interface
             _secondaryReading = Val(values(2))
             '*********************************************************************
         End If
-        DigitDisplay.Value = Format(_primaryReading, "0.000")   'Update the digital display
+        _sevenSegmentArray.Value = Format(_primaryReading, "0.000")   'Update the digital display
         'Update the progress bar
-        Dim progressValue As Integer = ToolProgressBar.Value + 5
+        Dim progressValue As Integer = _progressBar1.Value + 5
         ' Steps by 5 and wraps to 0 once the next step would pass Maximum; with Maximum 100 the
         ' bar cycles through 21 positions.
-        If progressValue <= ToolProgressBar.Maximum Then
-            ToolProgressBar.Value = progressValue
+        If progressValue <= _progressBar1.Maximum Then
+            _progressBar1.Value = progressValue
         Else
-            ToolProgressBar.Value = 0
+            _progressBar1.Value = 0
         End If
         ' The maximum starts at 0 after a reset, so negative readings never become the maximum.
         If _primaryReading > _primaryMaximum Then
@@ -260,33 +260,33 @@ Partial Public Class LPM_Interface
                 _recordStartTime = _baseValue
                 _isPrintReady = True
             End If
-            ' Logs at most once per CountUpDown seconds; with 0.2 s ticks and a value of 1, every
+            ' Logs at most once per _loggingIntervalUpDown seconds; with 0.2 s ticks and a value of 1, every
             ' fifth sample is logged.
-            If currentTime - _lastLogTime >= Convert.ToDouble(CountUpDown.Value) Then
-                LogDataPoint(currentTime - _recordStartTime, _primaryReading, 0)
+            If currentTime - _lastLogTime >= Convert.ToDouble(_loggingIntervalUpDown.Value) Then
+                CSV_Record(currentTime - _recordStartTime, _primaryReading, 0)
                 _lastLogTime = currentTime
             End If
         End If
     End Sub
 
-    Private Sub OnSampleTimerTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpdateTimer.Tick
+    Private Sub OnSampleTimerTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _refreshTimer.Tick
         ' Elapsed seconds come from counting ticks, not from a clock: each tick adds
         ' Interval/1000, so a 200 ms interval adds 0.2 s. A late or missed tick makes this drift
         ' from real time.
-        _baseValue += UpdateTimer.Interval / 1000
+        _baseValue += _refreshTimer.Interval / 1000
         ProcessSample()
         ' Blocks the UI thread for 20 ms on every tick.
         Threading.Thread.Sleep(20)  'pause before giving control back to the window manager
     End Sub
 
-    Private Sub OnShowLogClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowLogButton.Click
-        My.Forms.DataViewer.Show()
+    Private Sub OnShowLogClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _viewChartMenu.Click
+        My.Forms.Chart.Show()
         ' The viewer is shown before its filename and date are set.
-        My.Forms.DataViewer.Filename = InputTextBox.Text 'Set the filename initially
-        My.Forms.DataViewer.DateTime = Now()
+        My.Forms.Chart.Filename = _logFileNameTextBox.Text 'Set the filename initially
+        My.Forms.Chart.DateTime = Now()
     End Sub
 
-    Private Sub OnExitClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitButton.Click
+    Private Sub OnExitClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _fileExitMenu.Click
         ' Close runs FormClosing first, saving the position and closing the port; End then stops
         ' the process.
         Me.Close()

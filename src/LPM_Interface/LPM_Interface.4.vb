@@ -18,20 +18,20 @@ Partial Public Class LPM_Interface
         Dim nString As ToolStripMenuItem
 
         ' Update combo box
-        Me.MenuItemThird.DropDownItems.Clear()
-        Me.CheckList.Items.Clear()
+        Me._commPortMenu.DropDownItems.Clear()
+        Me._portCheckedListBox.Items.Clear()
 
         For Each inDev In My.Computer.Ports.SerialPortNames
 
             Found = False
             ' The scan starts at index 1, so the item at index 0 is never compared against the new
             ' name.
-            For j = 1 To Me.CheckList.Items.Count - 1 Step 1
-                If inDev = Me.CheckList.Items(j).ToString() Then Found = True
+            For j = 1 To Me._portCheckedListBox.Items.Count - 1 Step 1
+                If inDev = Me._portCheckedListBox.Items(j).ToString() Then Found = True
             Next j
             Select Case Found
                 Case False
-                    Me.CheckList.Items.Add(inDev)
+                    Me._portCheckedListBox.Items.Add(inDev)
             End Select
         Next
 
@@ -39,9 +39,9 @@ Partial Public Class LPM_Interface
         ' carries that exact name.
         lastPort = GetSetting(Application.ProductName, "PROGRAM_SETTING", "LASTPORT", "---")
 
-        For Each Selected In Me.CheckList.Items
+        For Each Selected In Me._portCheckedListBox.Items
 
-            Dim m_mnu As New ToolStripMenuItem("Static Item", Me.MenuItemFourth.Image, AddressOf Com_Setting_Click)
+            Dim m_mnu As New ToolStripMenuItem("Static Item", Me._com1Menu.Image, AddressOf Com_Setting_Click)
             m_mnu.Text = Selected
             ' Tag keeps only the fourth character of the name, so "COM3" gives "3".
             m_mnu.Tag = Mid(Selected, 4, 1)
@@ -52,21 +52,21 @@ Partial Public Class LPM_Interface
                 m_mnu.Checked = True
                 _commManager.PortName = Selected
             End If
-            Me.MenuItemThird.DropDownItems.Add(m_mnu)
+            Me._commPortMenu.DropDownItems.Add(m_mnu)
         Next
 
-        nString = New ToolStripMenuItem("Static Item", Me.MenuItemSeventeenth.Image, AddressOf Refresh_COM_Click)
+        nString = New ToolStripMenuItem("Static Item", Me._comDummyMenu.Image, AddressOf Refresh_COM_Click)
         nString.Text = "Refresh..."
         nString.Visible = False
-        Me.MenuItemThird.DropDownItems.Add(nString)
+        Me._commPortMenu.DropDownItems.Add(nString)
 
     End Sub
 
-    Private Sub Com_Setting_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemFourth.Click
+    Private Sub Com_Setting_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles _com1Menu.Click
 
         ' Every item, Refresh included, is unchecked first so that only the clicked one ends up
         ' checked.
-        For Each miFont As Object In Me.MenuItemThird.DropDownItems
+        For Each miFont As Object In Me._commPortMenu.DropDownItems
             miFont.Checked = False
         Next
 
@@ -86,7 +86,7 @@ Partial Public Class LPM_Interface
         SaveSetting(Application.ProductName, "PROGRAM_SETTING", "LASTPORT", sender.Text)
 
     End Sub
-    Private Sub TopCom_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExitMenuItem.Click
+    Private Sub TopCom_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles _fileExitMenu.Click
         Me.Close()
         End
     End Sub
@@ -99,27 +99,27 @@ Partial Public Class LPM_Interface
 
         Ret = ""
 
-        Ret = Me.InputTextBox.Text & ".csv"
+        Ret = Me._logFileNameTextBox.Text & ".csv"
 
-        Me.SaveDialog.Title = "Export As..."
+        Me._saveFileDialog.Title = "Export As..."
 
         ''Le due istruzioni seguenti estendono i casi
         ''per il nome del file
 
-        Me.SaveDialog.Filter = "Comma separated|*.csv| All Files|*.*"
-        Me.SaveDialog.AddExtension = True
-        Me.SaveDialog.DefaultExt = ".csv"
+        Me._saveFileDialog.Filter = "Comma separated|*.csv| All Files|*.*"
+        Me._saveFileDialog.AddExtension = True
+        Me._saveFileDialog.DefaultExt = ".csv"
 
-        Me.SaveDialog.FileName = Ret
+        Me._saveFileDialog.FileName = Ret
 
-        Me.SaveDialog.OverwritePrompt = True
+        Me._saveFileDialog.OverwritePrompt = True
 
         ' An empty result means cancel, and callers return at once.
-        If Me.SaveDialog.ShowDialog <> DialogResult.OK Then
+        If Me._saveFileDialog.ShowDialog <> DialogResult.OK Then
             OpenCSVFile = ""
             Exit Function
         End If
-        OpenCSVFile = Me.SaveDialog.FileName
+        OpenCSVFile = Me._saveFileDialog.FileName
     End Function
 
 
@@ -135,7 +135,7 @@ Partial Public Class LPM_Interface
 
             _tagA = _tagB.OpenTextFile(FilePath, True)
 
-            _tagA.WriteLine("Csv file linked with Project " & Me.InputTextBox.Text & vbCrLf & "EXPORTATION STARTED AT TIME " & Format(Now, "General Date"))
+            _tagA.WriteLine("Csv file linked with Project " & Me._logFileNameTextBox.Text & vbCrLf & "EXPORTATION STARTED AT TIME " & Format(Now, "General Date"))
         End If
         _isLogging = True
     End Sub
@@ -157,98 +157,98 @@ Partial Public Class LPM_Interface
         End If
     End Sub
 
-    Private Sub CSV_Rec_Toggle(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ButtonThree.Click
+    Private Sub CSV_Rec_Toggle(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _logStartButton.Click
 
         ' The button caption is the recording state, and any caption other than "StartCSV" means
         ' stop.
-        If Me.ButtonThree.Text = "StartCSV" Then
+        If Me._logStartButton.Text = "StartCSV" Then
             _statusText = OpenCSVFile()
             If _statusText = "" Then Exit Sub
             ' Setting this text raises LP_Params_Changed, which stores the name as the LP setting.
-            Me.InputTextBox.Text = System.IO.Path.GetFileNameWithoutExtension(_statusText)
+            Me._logFileNameTextBox.Text = System.IO.Path.GetFileNameWithoutExtension(_statusText)
             Call CSV_Record_Start(_statusText)
-            Me.ButtonThree.Text = "StopCsv"
+            Me._logStartButton.Text = "StopCsv"
             ' Set only after the file is open, so CSV_Record never writes to an unopened file.
             _isRecording = True
-            Me.StatusLabelOne.Text = "LastFile:" & Me.InputTextBox.Text
+            Me._statusLabel1.Text = "LastFile:" & Me._logFileNameTextBox.Text
         Else
             Call CSV_Record_Stop()
             _isRecording = False
-            Me.ButtonThree.Text = "StartCSV"
-            Me.StatusLabelOne.Text = ""
+            Me._logStartButton.Text = "StartCSV"
+            Me._statusLabel1.Text = ""
         End If
     End Sub
 
-    Private Sub LP_Params_Changed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles InputTextBox.TextChanged
+    Private Sub LP_Params_Changed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _logFileNameTextBox.TextChanged
         ' Text changes are ignored while _isInitialized is True.
         If Me._isInitialized Then Exit Sub
 
-        If DataViewer.Visible Then
-            DataViewer.Filename = CStr(eventSender.Text)
+        If Chart.Visible Then
+            Chart.Filename = CStr(eventSender.Text)
         End If
         SaveSetting(Application.ProductName, "PROGRAM_SETTING", "LP", CStr(eventSender.Text))
     End Sub
 
-    Private Sub ExpandConsoleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenuItemTenth.Click
-        MenuItemTenth.Checked = Not MenuItemTenth.Checked
-        _isChartReady = MenuItemTenth.Checked
+    Private Sub ExpandConsoleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _logAutostartMenu.Click
+        _logAutostartMenu.Checked = Not _logAutostartMenu.Checked
+        _isChartReady = _logAutostartMenu.Checked
         ' The flag is stored as the text "True" or "False".
         SaveSetting(Application.ProductName, "PROGRAM_SETTING", "SHOW_OUT", CStr(_isChartReady))
     End Sub
 
-    Private Sub ToggleConsole(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SettingsMenuItem.Click
-        SettingsMenuItem.Checked = Not SettingsMenuItem.Checked
-        If SettingsMenuItem.Checked Then
-            Me.BaudRateTrackBar.Visible = True
+    Private Sub ToggleConsole(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _testModeMenu.Click
+        _testModeMenu.Checked = Not _testModeMenu.Checked
+        If _testModeMenu.Checked Then
+            Me._trackBar1.Visible = True
             ' The form is widened by 20 pixels past the panel's right edge, and hiding the panel
             ' cuts the form back to its left edge.
-            Me.Width = Me.BaudRateTrackBar.Left + Me.BaudRateTrackBar.Width + 20
+            Me.Width = Me._trackBar1.Left + Me._trackBar1.Width + 20
         Else
-            Me.BaudRateTrackBar.Visible = False
-            Me.Width = Me.BaudRateTrackBar.Left
+            Me._trackBar1.Visible = False
+            Me.Width = Me._trackBar1.Left
         End If
     End Sub
 
-    Private Sub OpenImmediate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles GraphMenuItem.Click
-        GraphViewer.Show()
+    Private Sub OpenImmediate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _graphMenu.Click
+        Chart.Show()
     End Sub
 
-    Private Sub OpenFGL_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OpenFileMenuItem.Click
+    Private Sub OpenFGL_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _fileLoadMenu.Click
         Dim code As String = ""
         If Not ShowOpenDialog(code) Then Exit Sub
 
-        DataViewer.Show()
-        DataViewer.Load_File(code)
+        Chart.Show()
+        Chart.Load_File(code)
     End Sub
 
-    Private Sub Set_Out2m(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenuItemSixth.Click
-        MenuItemSixth.Checked = True
-        MenuItemSeventh.Checked = False
-        MenuItemEighth.Checked = False
+    Private Sub Set_Out2m(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _channel1Menu.Click
+        _channel1Menu.Checked = True
+        _channel2Menu.Checked = False
+        _channel3Menu.Checked = False
         _hasSecondChannel = True
         _hasFirstChannel = False
         Call ResetGraph()
     End Sub
 
-    Private Sub Set_In2m(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenuItemSeventh.Click
-        MenuItemSixth.Checked = False
-        MenuItemSeventh.Checked = True
-        MenuItemEighth.Checked = False
+    Private Sub Set_In2m(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _channel2Menu.Click
+        _channel1Menu.Checked = False
+        _channel2Menu.Checked = True
+        _channel3Menu.Checked = False
         _hasSecondChannel = False
         _hasFirstChannel = True
         Call ResetGraph()
     End Sub
 
-    Private Sub Set_LoopMode(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenuItemEighth.Click
-        MenuItemSixth.Checked = False
-        MenuItemSeventh.Checked = False
-        MenuItemEighth.Checked = True
+    Private Sub Set_LoopMode(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _channel3Menu.Click
+        _channel1Menu.Checked = False
+        _channel2Menu.Checked = False
+        _channel3Menu.Checked = True
         _hasSecondChannel = True
         _hasFirstChannel = True
         Call ResetGraph()
     End Sub
 
-    Private Sub SerialExport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ExportMenuItem.Click
+    Private Sub SerialExport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _fileSaveMenu.Click
 
         Dim inDateKey As Integer
         Dim inDoc As Object
@@ -263,7 +263,7 @@ Partial Public Class LPM_Interface
         End If
 
         inDoc = inObj.OpenTextFile(inFilepath, True)
-        inDoc.WriteLine("Csv file linked with Project " & Me.InputTextBox.Text & vbCrLf & "EXPORTATION STARTED AT TIME " & Format(Now, "General Date"))
+        inDoc.WriteLine("Csv file linked with Project " & Me._logFileNameTextBox.Text & vbCrLf & "EXPORTATION STARTED AT TIME " & Format(Now, "General Date"))
 
         ' The loop includes nPoints, so both point lists must hold at least nPoints + 1 entries,
         ' paired by index.
@@ -275,11 +275,11 @@ Partial Public Class LPM_Interface
 
     End Sub
 
-    Private Sub MenuItemThird_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenuItemThird.Click
+    Private Sub MenuItemThird_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _commPortMenu.Click
         Call Update_COM_Ports()
     End Sub
 
-    Private Sub Refresh_COM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenuItemSeventeenth.Click
+    Private Sub Refresh_COM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _comDummyMenu.Click
     End Sub
 
 End Class

@@ -26,7 +26,7 @@ Namespace LPM_Interface
         ''' settings so it survives restarts, then applies it to the port.
         ''' </summary>
         Private Sub SetBaudRate(ByVal portSet As String)
-            For Each item As Object In SaveMenuItem.DropDownItems
+            For Each item As Object In _baudRateMenu.DropDownItems
                 If item.Text = portSet Then
                     item.Checked = True
                 Else
@@ -52,7 +52,7 @@ Namespace LPM_Interface
         '*****************************************************************************
         '* Common Call Back functions for validating and formating sellected options *
         '*****************************************************************************
-        Private Sub OnBaudRateClicked(ByVal sender As Object, ByVal e As EventArgs) Handles BaudRateItem1.Click, BaudRateItem2.Click, BaudRateItem3.Click, BaudRateItem4.Click, BaudRateItem5.Click, BaudRateItem6.Click
+        Private Sub OnBaudRateClicked(ByVal sender As Object, ByVal e As EventArgs) Handles _baud300Menu.Click, _baud1200Menu.Click, _baud2400Menu.Click, _baud4800Menu.Click, _baud9600Menu.Click, _baud19200Menu.Click
             ' The clicked item's caption is passed as the rate, so each baud-rate caption must be
             ' exactly the value the port expects.
             SetBaudRate(sender.Text)
@@ -72,7 +72,7 @@ Namespace LPM_Interface
                                          ByVal menuStrip As ContextMenuStrip, _
                                          ByVal mousePt As Point, _
                                          ByVal objState As ZedGraphControl.ContextMenuObjectState) _
-                                         Handles GraphControl.ContextMenuBuilder
+                                         Handles _zedGraphControl.ContextMenuBuilder
             ' This runs every time the menu opens, so the Auto Scale check mark always matches the
             ' current _fullRange.
             Dim menuAutoScale As ToolStripMenuItem
@@ -100,7 +100,7 @@ Namespace LPM_Interface
                         item.Visible = False
                 End Select
             Next
-            menuAutoScale = New ToolStripMenuItem("&Auto Scale", FileMenuItem.Image, New EventHandler(AddressOf ToggleFullRange))
+            menuAutoScale = New ToolStripMenuItem("&Auto Scale", _graphMenu.Image, New EventHandler(AddressOf ToggleFullRange))
             menuAutoScale.Name = "&Auto Scale"
             menuAutoScale.Tag = "autoscale"
             menuAutoScale.Text = "&Auto Scale"
@@ -128,8 +128,8 @@ Namespace LPM_Interface
                 End If
                 _graphPane.XAxis.Scale.Min = xMin
                 _graphPane.XAxis.Scale.Max = xMax
-                GraphControl.AxisChange()
-                GraphControl.Invalidate()
+                _zedGraphControl.AxisChange()
+                _zedGraphControl.Invalidate()
             End If
         End Sub
 
@@ -147,7 +147,7 @@ Namespace LPM_Interface
         ''' built from today's date; a full match toggles the service tools, and any mismatch
         ''' restarts the sequence and lets the key through.
         ''' </summary>
-        Private Overloads Sub OnKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles GraphControl.KeyPress
+        Private Overloads Sub OnKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles _zedGraphControl.KeyPress
             Dim isControl As Boolean = Char.IsControl(e.KeyChar)
 
             Dim charcode As Integer = Asc(e.KeyChar)
@@ -188,15 +188,15 @@ Namespace LPM_Interface
         Private Sub SetToolsVisible(ByVal value As Boolean)
 
             _isMeterMode = value
-            SaveMenuItem.Visible = _isMeterMode
-            ValueLabel.Visible = _isMeterMode
-            StatusLabel.Visible = _isMeterMode
+            _baudRateMenu.Visible = _isMeterMode
+            _shopModeLabel.Visible = _isMeterMode
+            _versionLabel.Visible = _isMeterMode
             ' Beeps only before the form has finished initializing.
             If Not _isInitialized Then Beep()
         End Sub
 
 
-        Private Sub OnToolsToggleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ValueLabel.DoubleClick
+        Private Sub OnToolsToggleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _shopModeLabel.DoubleClick
             SetToolsVisible(Not _isMeterMode)
 
         End Sub
@@ -212,15 +212,15 @@ Namespace LPM_Interface
             sourceFile = ""
             Dim rc As Boolean = False
 
-            InputFileDialog.Title = "Select File Containing Integration Data"
-            InputFileDialog.Filter = "sd-card binary (*.txt)|*.txt"
-            InputFileDialog.AddExtension = True
-            InputFileDialog.DefaultExt = ".txt"
-            InputFileDialog.FileName = "summer.txt"
+            _openFileDialog.Title = "Select File Containing Integration Data"
+            _openFileDialog.Filter = "sd-card binary (*.txt)|*.txt"
+            _openFileDialog.AddExtension = True
+            _openFileDialog.DefaultExt = ".txt"
+            _openFileDialog.FileName = "summer.txt"
 
 
-            If InputFileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                sourceFile = InputFileDialog.FileName
+            If _openFileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                sourceFile = _openFileDialog.FileName
                 rc = True
             End If
 
@@ -230,9 +230,9 @@ Namespace LPM_Interface
         Private Sub LoadData(ByVal sourceFile)
             ' Show graph on screen
 
-            Me.InputTextBox.Text = Path.GetFileNameWithoutExtension(sourceFile)
+            Me._logFileNameTextBox.Text = Path.GetFileNameWithoutExtension(sourceFile)
 
-            ButtonOne.Enabled = False
+            _runButton.Enabled = False
             Dim fso As Object = CreateObject("Scripting.FileSystemObject")
 
             ' Mode 1 opens for reading; True creates the file if it does not exist.
@@ -307,20 +307,20 @@ Namespace LPM_Interface
             _maxPoints.Add((_dataPoints.Item(0)).X, maxCount)
             _maxPoints.Add((_dataPoints.Item((Me.nPoints - 1))).X, maxCount)
 
-            TextBoxThree.Text = Format(meancount, "1.##")
+            _avgTextBox.Text = Format(meancount, "1.##")
 
-            TextBoxTwo.Text = Format(maxCount, "")
+            _maxTextBox.Text = Format(maxCount, "")
 
             _graphPane.XAxis.Scale.Min = (_dataPoints.Item(0)).X
             _graphPane.XAxis.Scale.Max = (_dataPoints.Item((Me.nPoints - 1))).X
 
             _graphPane.YAxis.Scale.Min = 0
             _graphPane.YAxis.Scale.MaxAuto = True
-            DigitDisplay.Value = maxCount
+            _sevenSegmentArray.Value = maxCount
 
-            Me.GraphControl.AxisChange()
+            Me._zedGraphControl.AxisChange()
 
-            GraphControl.Invalidate()
+            _zedGraphControl.Invalidate()
 
         End Sub
 
@@ -328,8 +328,8 @@ Namespace LPM_Interface
         ''' Returns an empty string when the dialog is cancelled.
         ''' </summary>
         Private Function ShowSaveDialog() As String
-            Dim SaveImage As SaveFileDialog = Me.SaveDialog
-            SaveImage.FileName = Me.InputTextBox.Text
+            Dim SaveImage As SaveFileDialog = Me._saveFileDialog
+            SaveImage.FileName = Me._logFileNameTextBox.Text
             SaveImage.Title = "Save Graph As..."
             SaveImage.Filter = "PNG image (*.png)|*.png"
             SaveImage.AddExtension = True
@@ -353,16 +353,16 @@ Namespace LPM_Interface
                 Return
             End If
 
-            ' The bitmap takes PlotPanel's size; PanelSecondary is then drawn into the same image.
-            Dim plotImage As New Bitmap(PlotPanel.ClientRectangle.Width, PlotPanel.ClientRectangle.Height)
+            ' The bitmap takes _printPanel's size; _displayPanel is then drawn into the same image.
+            Dim plotImage As New Bitmap(_printPanel.ClientRectangle.Width, _printPanel.ClientRectangle.Height)
 
-            Me.PlotPanel.DrawToBitmap(plotImage, PlotPanel.ClientRectangle)
+            Me._printPanel.DrawToBitmap(plotImage, _printPanel.ClientRectangle)
 
-            ' PanelSecondary is placed at its offset inside PanelMain so it lands where it sits on
+            ' _displayPanel is placed at its offset inside _chartPanel so it lands where it sits on
             ' screen.
-            Dim dashRect As New Rectangle(PanelSecondary.Left, PanelMain.Top + PanelSecondary.Top, _
-                                          PanelSecondary.Width, PanelSecondary.Height)
-            PanelSecondary.DrawToBitmap(plotImage, dashRect)
+            Dim dashRect As New Rectangle(_displayPanel.Left, _chartPanel.Top + _displayPanel.Top, _
+                                          _displayPanel.Width, _displayPanel.Height)
+            _displayPanel.DrawToBitmap(plotImage, dashRect)
 
             Dim extension As String = Path.GetExtension(bitmapFileName)
             ' The match is case-sensitive, and an extension not listed here (e.g. ".PNG" or
@@ -387,9 +387,9 @@ Namespace LPM_Interface
 #End Region
 
 
-        Private Sub OnHelpClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpItem.Click
+        Private Sub OnHelpClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _helpHelpMenu.Click
 
-            Help.ShowHelp(Me.ButtonOne, "lanrotro_manual.pdf")
+            Help.ShowHelp(Me._runButton, "lanrotro_manual.pdf")
         End Sub
     End Class
 
