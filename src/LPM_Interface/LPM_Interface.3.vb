@@ -286,6 +286,10 @@ Partial Public Class LPM_Interface
         My.Forms.Chart.DateTime = Now()
     End Sub
 
+    Private Sub OnAboutClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _helpAboutMenu.Click
+        My.Forms.About.ShowDialog()
+    End Sub
+
     Private Sub OnExitClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _fileExitMenu.Click
         ' Close runs FormClosing first, saving the position and closing the port; End then stops
         ' the process.

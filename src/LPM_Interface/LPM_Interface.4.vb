@@ -164,7 +164,7 @@ Partial Public Class LPM_Interface
         If Me._logStartButton.Text = "StartCSV" Then
             _statusText = OpenCSVFile()
             If _statusText = "" Then Exit Sub
-            ' Setting this text raises LP_Params_Changed, which stores the name as the LP setting.
+            ' Setting this text raises LP_Params_Changed, which stores the name for the next start.
             Me._logFileNameTextBox.Text = System.IO.Path.GetFileNameWithoutExtension(_statusText)
             Call CSV_Record_Start(_statusText)
             Me._logStartButton.Text = "StopCsv"
@@ -186,14 +186,14 @@ Partial Public Class LPM_Interface
         If Chart.Visible Then
             Chart.Filename = CStr(eventSender.Text)
         End If
-        SaveSetting(Application.ProductName, "PROGRAM_SETTING", "LP", CStr(eventSender.Text))
+        SaveSetting(Application.ProductName, App.Text.ResourceStrings.GetString(2944), App.Text.ResourceStrings.GetString(5843), CStr(eventSender.Text))
     End Sub
 
     Private Sub ExpandConsoleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _logAutostartMenu.Click
         _logAutostartMenu.Checked = Not _logAutostartMenu.Checked
         _isChartReady = _logAutostartMenu.Checked
         ' The flag is stored as the text "True" or "False".
-        SaveSetting(Application.ProductName, "PROGRAM_SETTING", "SHOW_OUT", CStr(_isChartReady))
+        SaveSetting(Application.ProductName, App.Text.ResourceStrings.GetString(2944), App.Text.ResourceStrings.GetString(5901), CStr(_isChartReady))
     End Sub
 
     Private Sub ToggleConsole(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _testModeMenu.Click

@@ -34,7 +34,7 @@ Namespace LPM_Interface
                 End If
             Next
             _BaudRate = portSet
-            SaveSetting(Application.ProductName, "Settings", "BaudRate", _BaudRate)
+            SaveSetting(Application.ProductName, ResourceStrings.GetString(2944), ResourceStrings.GetString(5916), _BaudRate)
             ' Close the current port, if it is open
             If _commManager.IsOpen Then
                 _commManager.ClosePort()
