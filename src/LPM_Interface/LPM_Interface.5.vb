@@ -161,7 +161,7 @@ Namespace LPM_Interface
             ' outside it is handed back.
             e.Handled = True
             If _channelSelection > 0 Then
-                If _channelSelection > 7 Then
+                If Not isControl Then
                     d = c
                 End If
                 If d = secretcode.Chars(_channelSelection) Then
