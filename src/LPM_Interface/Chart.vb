@@ -706,6 +706,10 @@ Public Class Chart
         WatermarkPicture.DrawToBitmap(bm, rect2)
         rect3 = New Rectangle(TitleLabel.Left, TitleLabel.Top, TitleLabel.Width, TitleLabel.Height)
         TitleLabel.DrawToBitmap(bm, rect3)
+        ' Mono's DrawToBitmap leaves out a panel's children, so the graph and labels are drawn too.
+        For Each child As Control In New Control() {GraphControl, DateTimeLabel, FilenameLabel}
+            child.DrawToBitmap(bm, child.Bounds)
+        Next
 
         pPage = e.PageSettings
 
@@ -919,6 +923,10 @@ Public Class Chart
         WatermarkPicture.DrawToBitmap(bmap, rect2)
         rect3 = New Rectangle(TitleLabel.Left, TitleLabel.Top, TitleLabel.Width, TitleLabel.Height)
         TitleLabel.DrawToBitmap(bmap, rect3)
+        ' As in PrintPage, the panel's children are drawn too.
+        For Each child As Control In New Control() {GraphControl, DateTimeLabel, FilenameLabel}
+            child.DrawToBitmap(bmap, child.Bounds)
+        Next
 
         StrExt = Path.GetExtension(filename)
 
