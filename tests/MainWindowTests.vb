@@ -21,6 +21,13 @@ Public Class MainWindowTests
         form._runButton.PerformClick()
     End Sub
 
+    ' Logging > StartCSV, with the log file chosen in its dialog.
+    Private Shared Function StartLog(ByVal form As LPM_Interface.LPM_Interface, ByVal name As String) As String
+        Dim log = TempFile(name)
+        ChoosingFile(log, Sub() form._logStartButton.PerformClick())
+        Return log
+    End Function
+
     <Fact>
     Public Sub StartRestoresSavedSettingsAndShowsVersion()
         SaveSetting(Product(), Section(), Key(5843), "run7")
@@ -112,8 +119,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub ResetClearsReadingsAndPlotAndStopsLog()
         Using form = OpenMain()
-            Dim log = TempFile("reset.csv")
-            ChoosingFile(log, Sub() form._logStartButton.PerformClick())
+            Dim log = StartLog(form, "reset.csv")
             StartTestMode(form, 3)
             Tick(form, 6)
             form._runButton.PerformClick()
@@ -133,8 +139,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub CsvLogWritesHeaderThenALinePerIntervalAndClosesOnStop()
         Using form = OpenMain()
-            Dim log = TempFile("run.csv")
-            ChoosingFile(log, Sub() form._logStartButton.PerformClick())
+            Dim log = StartLog(form, "run.csv")
             Assert.Equal("StopCsv", form._logStartButton.Text)
             Assert.Equal("run", form._logFileNameTextBox.Text)
             StartTestMode(form, 3)
@@ -154,8 +159,7 @@ Public Class MainWindowTests
         Using form = OpenMain()
             form._logAutostartMenu.PerformClick()
             Assert.True(form._logAutostartMenu.Checked)
-            Dim log = TempFile("auto.csv")
-            ChoosingFile(log, Sub() form._logStartButton.PerformClick())
+            Dim log = StartLog(form, "auto.csv")
             StartTestMode(form, 0)
             Tick(form, 10)
             form._trackBar1.Value = 2
@@ -328,11 +332,10 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub ClosingSavesPositionStopsLogAndClosesChart()
-        Dim log = TempFile("close.csv")
         Dim form = OpenMain()
         form.Left = 123
         form.Top = 45
-        ChoosingFile(log, Sub() form._logStartButton.PerformClick())
+        Dim log = StartLog(form, "close.csv")
         StartTestMode(form, 1)
         Tick(form, 6)
         form._viewChartMenu.PerformClick()
