@@ -1,6 +1,7 @@
 ' Stand-in for the COM class Scripting.FileSystemObject, which does not exist here. Mono's
 ' CreateObject makes the class whose ProgId fits, so CreateObject("Scripting.FileSystemObject")
-' gets this one. Mode 1 of OpenTextFile reads; any other mode writes a new file.
+' gets this one. Mode 1 of OpenTextFile reads and mode 2 writes from the start; any other mode is
+' refused. A missing file is an error unless create is True.
 Imports System.IO
 
 Namespace Scripting
@@ -16,8 +17,12 @@ Namespace Scripting
         End Sub
 
         Public Function OpenTextFile(ByVal path As String, Optional ByVal iomode As Integer = 1, Optional ByVal create As Boolean = False) As TextStream
-            If iomode <> 1 Then Return New TextStream(New StreamWriter(path, False))
-            If create AndAlso Not File.Exists(path) Then File.WriteAllText(path, "")
+            If iomode <> 1 AndAlso iomode <> 2 Then Throw New ArgumentException("Invalid procedure call or argument")
+            If Not File.Exists(path) Then
+                If Not create Then Throw New FileNotFoundException("File not found", path)
+                File.WriteAllText(path, "")
+            End If
+            If iomode = 2 Then Return New TextStream(New StreamWriter(path, False))
             Return New TextStream(New StreamReader(path))
         End Function
     End Class

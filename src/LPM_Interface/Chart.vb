@@ -161,13 +161,13 @@ Public Class Chart
         mAvg = New TextObj("000.000", 0, 0)
         mMax = New TextObj("000.000", 0, 0)
 
-        mAvg.Location.CoordinateFrame = CoordType.XChartFractionYPaneFraction
+        mAvg.Location.CoordinateFrame = CoordType.XChartFractionYScale
         mAvg.Location.AlignH = AlignH.Left
         mAvg.Location.AlignV = AlignV.Bottom
 
         mAvg.IsClippedToChartRect = True
 
-        mMax.Location.CoordinateFrame = CoordType.XChartFractionYPaneFraction
+        mMax.Location.CoordinateFrame = CoordType.XChartFractionYScale
         mMax.Location.AlignH = AlignH.Left
         mMax.Location.AlignV = AlignV.Bottom
 
@@ -459,7 +459,7 @@ Public Class Chart
         Dim colCount As Integer
         Dim srcFile As Object
 
-        Dim xValue As Integer
+        Dim xValue As Double
 
         ' In OpenTextFile, mode 1 means read-only and True means a missing file is created empty.
         FSO = CreateObject("Scripting.FileSystemObject")
@@ -494,6 +494,9 @@ Public Class Chart
         ' close the file...
         srcFile.Close()
 
+        ' A file with no data row leaves the chart as it was.
+        If m_numPts = 0 Then Exit Sub
+
         ' clear the series...
         firstSeriesPoints.Clear()
         ' Clearing all four lists first means a new file never keeps points from the one before.
@@ -527,19 +530,17 @@ Public Class Chart
         srcFile.Close()
 
         ' Compute the average power and the max power from the data
-        Dim tmp1, nsum, nmax, tmp2 As Integer
+        Dim tmp1, nmax As Double
+        Dim nsum, tmp2 As Integer
         Dim pavg As Double
 
         ' make sure the power array is populated for this record...
         tmp1 = 0
-        ' xValue is an Integer, so each reading is rounded to a whole number before it enters the
-        ' max and the sum. Only positive readings are summed and counted. For readings 3.2, 0 and
-        ' 5.6 the code gets 3, 0 and 6, so nmax = 6, tmp1 = 9, nsum = 1 + 2 = 3 and pavg = 3.0.
+        ' Only positive readings are summed and counted. For readings 3.2, 0 and 5.6, nmax = 5.6,
+        ' tmp1 = 8.8, nsum = 2 and pavg = 4.4.
         nmax = 0
-        nsum = 1
+        nsum = 0
 
-        ' At least one data row is needed; with none, firstSeriesPoints(0) below has no point to
-        ' read.
         For tmp2 = 0 To m_numPts - 1
 
             ' get the power measurement
@@ -557,7 +558,7 @@ Public Class Chart
         Next tmp2
 
         ' calculate the average power
-        pavg = tmp1 / nsum
+        pavg = tmp1 / Math.Max(nsum, 1)
 
         ' add the values to a series
         mList2.Add(firstSeriesPoints(0).X, pavg)
@@ -717,7 +718,8 @@ Public Class Chart
         ' margins gives 810 wide and 1060 high.
         Dim NewHeight As Integer = pPage.PaperSize.Height - pPage.Margins.Top - pPage.Margins.Bottom
         Dim NewWidth As Integer = pPage.PaperSize.Width - pPage.Margins.Left - pPage.Margins.Right
-        e.Graphics.DrawImage(bm, pPage.Margins.Left, pPage.Margins.Right, NewHeight, NewWidth)
+        e.Graphics.DrawImage(bm, pPage.Margins.Left, pPage.Margins.Top, NewHeight, NewWidth)
+        bm.Dispose()
 
         e.HasMorePages = False
     End Sub
@@ -928,10 +930,10 @@ Public Class Chart
             child.DrawToBitmap(bmap, child.Bounds)
         Next
 
-        StrExt = Path.GetExtension(filename)
+        StrExt = Path.GetExtension(filename).ToLower()
 
-        ' Extensions are compared exactly as typed, so ".JPG" or ".jpeg" matches no case and no
-        ' file is written.
+        ' Extensions are compared in lower case, so ".JPG" matches and ".jpeg" matches no case and
+        ' no file is written.
         Select Case StrExt
             Case ".bmp"
                 bmap.Save(filename, System.Drawing.Imaging.ImageFormat.Bmp)
@@ -946,6 +948,7 @@ Public Class Chart
             Case ".tiff"
                 bmap.Save(filename, System.Drawing.Imaging.ImageFormat.Tiff)
         End Select
+        bmap.Dispose()
 
     End Sub
 

@@ -11,6 +11,7 @@ Public Class CommMgr
     Private _dataBits As String = String.Empty
     Private _portName As String = String.Empty
     Private MsgBuff As String = ""
+    Private MsgLock As New Object
     Dim _NewMsg As String
     Public _line_counter As Long
 
@@ -129,17 +130,19 @@ Public Class CommMgr
         ' Find the last start and stop chars, extract data in between
         '   and remove from the buffer
         ' 
-        mStop = InStrRev(MsgBuff, ResourceStrings.L10n(6729))
-        If mStop = 0 Then Return NewMsg
-        mDiff = MsgBuff.Substring(0, mStop - 1)
+        SyncLock MsgLock
+            mStop = InStrRev(MsgBuff, ResourceStrings.L10n(6729))
+            If mStop = 0 Then Return NewMsg
+            mDiff = MsgBuff.Substring(0, mStop - 1)
 
-        mStart = InStrRev(mDiff, ResourceStrings.L10n(6736))
-        If mStart = 0 Then Return NewMsg
+            mStart = InStrRev(mDiff, ResourceStrings.L10n(6736))
+            If mStart = 0 Then Return NewMsg
 
-        ' This drops the character at the 1-based match position and the two after it. A match at
-        ' 4 keeps text from index 6 on.
-        _NewMsg = mDiff.Substring(mStart + 2)
-        MsgBuff = MsgBuff.Substring(mStop)
+            ' This drops the character at the 1-based match position and the two after it. A match at
+            ' 4 keeps text from index 6 on.
+            _NewMsg = mDiff.Substring(mStart + 2)
+            MsgBuff = MsgBuff.Substring(mStop)
+        End SyncLock
         '
         ' Set the new message
         '
@@ -170,21 +173,23 @@ Public Class CommMgr
         ' Find the last start and stop chars, extract data in between
         '   and remove from the buffer
         ' 
-        mStop = InStrRev(MsgBuff, msgSent)
-        If mStop = 0 Then Return NewMsg
-        ' InStrRev is 1-based, so this takes everything before the last LF. For "x" & CR & "12.5"
-        ' & LF, mStop is 7 and mDiff is the first 6 characters.
-        mDiff = MsgBuff.Substring(0, mStop - 1)
+        SyncLock MsgLock
+            mStop = InStrRev(MsgBuff, msgSent)
+            If mStop = 0 Then Return NewMsg
+            ' InStrRev is 1-based, so this takes everything before the last LF. For "x" & CR & "12.5"
+            ' & LF, mStop is 7 and mDiff is the first 6 characters.
+            mDiff = MsgBuff.Substring(0, mStop - 1)
 
-        mStart = InStrRev(mDiff, msgReceived)
-        If mStart = 0 Then Return NewMsg
+            mStart = InStrRev(mDiff, msgReceived)
+            If mStart = 0 Then Return NewMsg
 
-        ' mStart is 1-based, so Substring(mStart) starts just after the CR. In the example, mStart
-        ' is 2 and this yields "12.5".
-        _NewMsg = mDiff.Substring(mStart)
-        ' Only the text after the last LF stays buffered, so older complete readings are
-        ' discarded.
-        MsgBuff = MsgBuff.Substring(mStop)
+            ' mStart is 1-based, so Substring(mStart) starts just after the CR. In the example, mStart
+            ' is 2 and this yields "12.5".
+            _NewMsg = mDiff.Substring(mStart)
+            ' Only the text after the last LF stays buffered, so older complete readings are
+            ' discarded.
+            MsgBuff = MsgBuff.Substring(mStop)
+        End SyncLock
         ' The counter grows only when a reading is extracted.
         Interlocked.Increment(_line_counter)
         NewMsg = _NewMsg
@@ -232,6 +237,7 @@ Public Class CommMgr
             '
             ' Set the handler
             '
+            RemoveHandler _comPort.DataReceived, AddressOf comPort_DataReceived
             AddHandler _comPort.DataReceived, AddressOf comPort_DataReceived
 
             Return True
@@ -288,21 +294,23 @@ Public Class CommMgr
 
     ''' <summary>
     ''' SerialPort raises DataReceived on its own thread, so MsgBuff is appended here while GetData
-    ''' and GetDataWbp cut it on the caller's thread.
+    ''' and GetDataWbp cut it on the caller's thread, each under MsgLock.
     ''' </summary>
     Private Sub comPort_DataReceived(ByVal sender As Object, ByVal e As SerialDataReceivedEventArgs)
 
         If _comPort.IsOpen = False Then Exit Sub
 
         Try
-            MsgBuff = MsgBuff + _comPort.ReadExisting()
-            Dim brl As Integer = MsgBuff.Length()
-            ' This keeps only the newest 4096 characters. For example, a 5000-character buffer
-            ' drops its first 904.
-            If brl > 4096 Then
-                MsgBuff = MsgBuff.Substring(brl - 4096)
-                brl = MsgBuff.Length()
-            End If
+            SyncLock MsgLock
+                MsgBuff = MsgBuff + _comPort.ReadExisting()
+                Dim brl As Integer = MsgBuff.Length()
+                ' This keeps only the newest 4096 characters. For example, a 5000-character buffer
+                ' drops its first 904.
+                If brl > 4096 Then
+                    MsgBuff = MsgBuff.Substring(brl - 4096)
+                    brl = MsgBuff.Length()
+                End If
+            End SyncLock
         Catch exc As Exception
         End Try
 

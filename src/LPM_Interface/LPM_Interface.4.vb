@@ -24,9 +24,7 @@ Partial Public Class LPM_Interface
         For Each inDev In My.Computer.Ports.SerialPortNames
 
             Found = False
-            ' The scan starts at index 1, so the item at index 0 is never compared against the new
-            ' name.
-            For j = 1 To Me._portCheckedListBox.Items.Count - 1 Step 1
+            For j = 0 To Me._portCheckedListBox.Items.Count - 1 Step 1
                 If inDev = Me._portCheckedListBox.Items(j).ToString() Then Found = True
             Next j
             Select Case Found
@@ -133,7 +131,7 @@ Partial Public Class LPM_Interface
                 _tagB.DeleteFile(FilePath, True)
             End If
 
-            _tagA = _tagB.OpenTextFile(FilePath, True)
+            _tagA = _tagB.OpenTextFile(FilePath, 2, True)
 
             _tagA.WriteLine("Csv file linked with Project " & Me._logFileNameTextBox.Text & vbCrLf & "EXPORTATION STARTED AT TIME " & Format(Now, "General Date"))
         End If
@@ -262,7 +260,7 @@ Partial Public Class LPM_Interface
             inObj.DeleteFile(inFilepath, True)
         End If
 
-        inDoc = inObj.OpenTextFile(inFilepath, True)
+        inDoc = inObj.OpenTextFile(inFilepath, 2, True)
         inDoc.WriteLine("Csv file linked with Project " & Me._logFileNameTextBox.Text & vbCrLf & "EXPORTATION STARTED AT TIME " & Format(Now, "General Date"))
 
         ' The loop includes nPoints, so both point lists must hold at least nPoints + 1 entries,

@@ -181,6 +181,8 @@ Namespace LPM_Interface
                     Case Else
                         e.Handled = False
                 End Select
+            Else
+                e.Handled = False
             End If
 
         End Sub
@@ -257,6 +259,9 @@ Namespace LPM_Interface
 
             r.Close()
 
+            ' A file with no data row leaves the graph as it was.
+            If nPoints = 0 Then Exit Sub
+
             _dataPoints.Clear()
             _averagePoints.Clear()
             _maxPoints.Clear()
@@ -279,14 +284,13 @@ Namespace LPM_Interface
                 End If
             End While
             r.Close()
-            Dim totalCounts As Integer = 0
-            Dim numCounts As Integer = 1
-            Dim maxCount As Integer = 0
-            Dim count2 As Integer
+            Dim totalCounts As Double = 0
+            Dim numCounts As Integer = 0
+            Dim maxCount As Double = 0
+            Dim count2 As Double
 
             For j As Integer = 0 To (Me.nPoints) - 1
-                ' CInt rounds to the nearest integer, with halves going to the even value.
-                count2 = CInt((_dataPoints.Item(j)).Y)
+                count2 = (_dataPoints.Item(j)).Y
                 ' maxCount starts at 0, so the peak shown is never below 0.
                 If (count2 > maxCount) Then
                     maxCount = count2
@@ -297,17 +301,16 @@ Namespace LPM_Interface
                     numCounts = numCounts + 1
                 End If
             Next j
-            Dim meancount As Double = totalCounts / numCounts
+            Dim meancount As Double = totalCounts / Math.Max(numCounts, 1)
 
-            ' Average and peak are drawn as two-point lines spanning the first to last X. At least
-            ' one data row is needed; with none, Item(0) raises an exception.
+            ' Average and peak are drawn as two-point lines spanning the first to last X.
             _averagePoints.Add((_dataPoints.Item(0)).X, meancount)
             _averagePoints.Add((_dataPoints.Item(Me.nPoints - 1)).X, meancount)
 
             _maxPoints.Add((_dataPoints.Item(0)).X, maxCount)
             _maxPoints.Add((_dataPoints.Item((Me.nPoints - 1))).X, maxCount)
 
-            _avgTextBox.Text = Format(meancount, "1.##")
+            _avgTextBox.Text = Format(meancount, "0.##")
 
             _maxTextBox.Text = Format(maxCount, "")
 
@@ -364,9 +367,8 @@ Namespace LPM_Interface
                                           _displayPanel.Width, _displayPanel.Height)
             _displayPanel.DrawToBitmap(plotImage, dashRect)
 
-            Dim extension As String = Path.GetExtension(bitmapFileName)
-            ' The match is case-sensitive, and an extension not listed here (e.g. ".PNG" or
-            ' ".jpg") writes no file.
+            Dim extension As String = Path.GetExtension(bitmapFileName).ToLower()
+            ' An extension not listed here (e.g. ".jpg") writes no file.
             Select Case (extension)
                 Case ".bmp"
                     plotImage.Save(bitmapFileName, System.Drawing.Imaging.ImageFormat.Bmp)
@@ -381,6 +383,7 @@ Namespace LPM_Interface
                 Case ".tiff"
                     plotImage.Save(bitmapFileName, System.Drawing.Imaging.ImageFormat.Tiff)
             End Select
+            plotImage.Dispose()
 
         End Sub
 
