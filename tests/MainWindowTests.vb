@@ -263,14 +263,16 @@ Public Class MainWindowTests
             form._testModeMenu.PerformClick()
             form._channel3Menu.PerformClick()
             form._trackBar1.Value = 5
-            Tick(form, form.nPoints + 1)
+            Tick(form, 3)
             Dim file = TempFile("export.csv")
             ChoosingFile(file, Sub() form._fileSaveMenu.PerformClick())
             Dim lines = IO.File.ReadAllLines(file)
             Assert.Equal("Csv file linked with Project " & form._logFileNameTextBox.Text, lines(0))
-            Assert.Equal(form.nPoints + 3, lines.Length)
-            Assert.Equal("0.00;5;4", lines(2))
-            Assert.Equal("45.20;5;4", lines.Last())
+            Assert.Equal({"0.00;5;4", "0.20;5;4", "0.40;5;4"}, lines.Skip(2))
+            Tick(form, form.nPoints)
+            Dim longer = TempFile("longer.csv")
+            ChoosingFile(longer, Sub() form._fileSaveMenu.PerformClick())
+            Assert.Equal("45.60;5;4", IO.File.ReadAllLines(longer).Last())
         End Using
     End Sub
 

@@ -263,9 +263,8 @@ Partial Public Class LPM_Interface
         inDoc = inObj.OpenTextFile(inFilepath, 2, True)
         inDoc.WriteLine("Csv file linked with Project " & Me._logFileNameTextBox.Text & vbCrLf & "EXPORTATION STARTED AT TIME " & Format(Now, "General Date"))
 
-        ' The loop includes nPoints, so both point lists must hold at least nPoints + 1 entries,
-        ' paired by index.
-        For inDateKey = 0 To nPoints
+        ' Every plotted point is written; the two point lists are paired by index.
+        For inDateKey = 0 To _dataPoints.Count - 1
             inDoc.WriteLine(Format(_dataPoints.Item(inDateKey).X, "0.00") & ";" & Format(_dataPoints.Item(inDateKey).Y, "") & ";" & Format(_auxPoints.Item(inDateKey).Y, ""))
         Next inDateKey
 
