@@ -160,24 +160,24 @@ Namespace LPM_Interface
             ' Keys are swallowed while the sequence is in progress; only a mismatch or a key
             ' outside it is handed back.
             e.Handled = True
-            If _channelSelection > 0 Then
+            If _keySequenceIndex > 0 Then
                 If Not isControl Then
                     d = c
                 End If
-                If d = secretcode.Chars(_channelSelection) Then
-                    _channelSelection += 1
-                    If _channelSelection = secretcode.Length Then
-                        SetToolsVisible(Not _isMeterMode)
-                        _channelSelection = 0
+                If d = secretcode.Chars(_keySequenceIndex) Then
+                    _keySequenceIndex += 1
+                    If _keySequenceIndex = secretcode.Length Then
+                        SetToolsVisible(Not _areToolsVisible)
+                        _keySequenceIndex = 0
                     End If
                 Else
-                    _channelSelection = 0 'restart
+                    _keySequenceIndex = 0 'restart
                     e.Handled = False
                 End If
             ElseIf isControl Then
                 Select Case (d)
                     Case "b"c
-                        _channelSelection = 1
+                        _keySequenceIndex = 1
                     Case Else
                         e.Handled = False
                 End Select
@@ -189,17 +189,17 @@ Namespace LPM_Interface
 
         Private Sub SetToolsVisible(ByVal value As Boolean)
 
-            _isMeterMode = value
-            _baudRateMenu.Visible = _isMeterMode
-            _shopModeLabel.Visible = _isMeterMode
-            _versionLabel.Visible = _isMeterMode
+            _areToolsVisible = value
+            _baudRateMenu.Visible = _areToolsVisible
+            _shopModeLabel.Visible = _areToolsVisible
+            _versionLabel.Visible = _areToolsVisible
             ' Beeps only before the form has finished initializing.
             If Not _isInitialized Then Beep()
         End Sub
 
 
         Private Sub OnToolsToggleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _shopModeLabel.DoubleClick
-            SetToolsVisible(Not _isMeterMode)
+            SetToolsVisible(Not _areToolsVisible)
 
         End Sub
 

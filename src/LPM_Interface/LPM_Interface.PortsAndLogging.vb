@@ -123,27 +123,27 @@ Partial Public Class LPM_Interface
 
     Private Sub CSV_Record_Start(ByVal FilePath As String)
         ' A second start while logging keeps the current file open and writes no new header.
-        If _isLogging = False Then
-            _tagB = CreateObject("Scripting.FileSystemObject")
+        If _isLogFileOpen = False Then
+            _fileSystem = CreateObject("Scripting.FileSystemObject")
             ' The existing file is deleted so the log starts empty; the dialog has already
             ' confirmed the overwrite.
-            If _tagB.FileExists(FilePath) Then
-                _tagB.DeleteFile(FilePath, True)
+            If _fileSystem.FileExists(FilePath) Then
+                _fileSystem.DeleteFile(FilePath, True)
             End If
 
-            _tagA = _tagB.OpenTextFile(FilePath, 2, True)
+            _logStream = _fileSystem.OpenTextFile(FilePath, 2, True)
 
-            _tagA.WriteLine("Csv file linked with Project " & Me._logFileNameTextBox.Text & vbCrLf & "EXPORTATION STARTED AT TIME " & Format(Now, "General Date"))
+            _logStream.WriteLine("Csv file linked with Project " & Me._logFileNameTextBox.Text & vbCrLf & "EXPORTATION STARTED AT TIME " & Format(Now, "General Date"))
         End If
-        _isLogging = True
+        _isLogFileOpen = True
     End Sub
 
     Private Sub CSV_Record_Stop()
         ' The writer is closed only if one was opened.
-        If _isLogging Then
-            Call _tagA.Close()
+        If _isLogFileOpen Then
+            Call _logStream.Close()
         End If
-        _isLogging = False
+        _isLogFileOpen = False
     End Sub
 
 
@@ -151,7 +151,7 @@ Partial Public Class LPM_Interface
         If _isRecording = True Then
             ' Fields are separated by semicolons, and the time has two decimals, so 1.5 becomes
             ' "1.50".
-            _tagA.WriteLine(Format(TimeOut, "0.00") & ";" & Format(pInOutT, "") & ";" & Format(pOutT, ""))
+            _logStream.WriteLine(Format(TimeOut, "0.00") & ";" & Format(pInOutT, "") & ";" & Format(pOutT, ""))
         End If
     End Sub
 
@@ -160,11 +160,11 @@ Partial Public Class LPM_Interface
         ' The button caption is the recording state, and any caption other than "StartCSV" means
         ' stop.
         If Me._logStartButton.Text = "StartCSV" Then
-            _statusText = OpenCSVFile()
-            If _statusText = "" Then Exit Sub
+            _logFilePath = OpenCSVFile()
+            If _logFilePath = "" Then Exit Sub
             ' Setting this text raises LP_Params_Changed, which stores the name for the next start.
-            Me._logFileNameTextBox.Text = System.IO.Path.GetFileNameWithoutExtension(_statusText)
-            Call CSV_Record_Start(_statusText)
+            Me._logFileNameTextBox.Text = System.IO.Path.GetFileNameWithoutExtension(_logFilePath)
+            Call CSV_Record_Start(_logFilePath)
             Me._logStartButton.Text = "StopCsv"
             ' Set only after the file is open, so CSV_Record never writes to an unopened file.
             _isRecording = True
@@ -189,9 +189,9 @@ Partial Public Class LPM_Interface
 
     Private Sub ExpandConsoleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _logAutostartMenu.Click
         _logAutostartMenu.Checked = Not _logAutostartMenu.Checked
-        _isChartReady = _logAutostartMenu.Checked
+        _isLogAutostart = _logAutostartMenu.Checked
         ' The flag is stored as the text "True" or "False".
-        SaveSetting(Application.ProductName, App.Text.ResourceStrings.GetString(2944), App.Text.ResourceStrings.GetString(5901), CStr(_isChartReady))
+        SaveSetting(Application.ProductName, App.Text.ResourceStrings.GetString(2944), App.Text.ResourceStrings.GetString(5901), CStr(_isLogAutostart))
     End Sub
 
     Private Sub ToggleConsole(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _testModeMenu.Click
@@ -223,8 +223,8 @@ Partial Public Class LPM_Interface
         _channel1Menu.Checked = True
         _channel2Menu.Checked = False
         _channel3Menu.Checked = False
-        _hasSecondChannel = True
-        _hasFirstChannel = False
+        _usesPrimaryChannel = True
+        _usesSecondaryChannel = False
         Call ResetGraph()
     End Sub
 
@@ -232,8 +232,8 @@ Partial Public Class LPM_Interface
         _channel1Menu.Checked = False
         _channel2Menu.Checked = True
         _channel3Menu.Checked = False
-        _hasSecondChannel = False
-        _hasFirstChannel = True
+        _usesPrimaryChannel = False
+        _usesSecondaryChannel = True
         Call ResetGraph()
     End Sub
 
@@ -241,8 +241,8 @@ Partial Public Class LPM_Interface
         _channel1Menu.Checked = False
         _channel2Menu.Checked = False
         _channel3Menu.Checked = True
-        _hasSecondChannel = True
-        _hasFirstChannel = True
+        _usesPrimaryChannel = True
+        _usesSecondaryChannel = True
         Call ResetGraph()
     End Sub
 

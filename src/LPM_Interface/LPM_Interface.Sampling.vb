@@ -41,13 +41,13 @@ Partial Public Class LPM_Interface
         _secondarySum = 0
         _trackBar1.Value = 0
         _sevenSegmentArray.Value = "0.000"
-        _baseValue = 0
+        _elapsedSeconds = 0
         _milliwattTextBox.Text = Format(_primaryReading, "0.000")
         _avgTextBox.Text = Format(_primaryAverage, "0.0")
         _maxTextBox.Text = Format(_primaryMaximum, "0.000")
-        ' _baseValue was just set to 0, so the log interval is measured from the reset.
-        _lastLogTime = _baseValue
-        _isPrintReady = False
+        ' _elapsedSeconds was just set to 0, so the log interval is measured from the reset.
+        _lastLogTime = _elapsedSeconds
+        _hasLogStarted = False
     End Sub
 
     Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -88,11 +88,11 @@ Partial Public Class LPM_Interface
             _logStartButton.Enabled() = False
             _runButton.Text = rcm.Get("c0746980f0a4cd0ad921ce2ee0dc4ac43")
             ' The corrupted-message count restarts on each connect.
-            _messageCount = 0
+            _badMessageCount = 0
             ' The start time is only reset when the graph is empty, so reconnecting without a
             ' reset continues the same timeline.
             If _pointIndex = 0 Then
-                _recordStartTime = _baseValue
+                _recordStartTime = _elapsedSeconds
             End If
             _refreshTimer.Enabled() = True
             _sevenSegmentArray.ColorLight() = Color.LimeGreen
@@ -145,9 +145,9 @@ Partial Public Class LPM_Interface
         If Math.Max(maximum, secondMaximum) > 10 Then
             _graphPane.YAxis.Scale.MaxAuto = True
         End If
-        ' The average and max lines are only redrawn while _hasSecondChannel is set. Their left
+        ' The average and max lines are only redrawn while _usesPrimaryChannel is set. Their left
         ' end follows the first data point, and their right end is at least nPoints/5.
-        If _hasSecondChannel Then
+        If _usesPrimaryChannel Then
             _averagePoints(0).X = _dataPoints(0).X 'Scroll the graph
             _averagePoints(0).Y = average
             _averagePoints(1).X = Math.Max(nPoints / 5, elapsedTime)
@@ -174,7 +174,7 @@ Partial Public Class LPM_Interface
         Dim tokenCount As Integer
         Dim simulatedValue As Single
         Dim reply As String = ""
-        Dim currentTime As Double = _baseValue
+        Dim currentTime As Double = _elapsedSeconds
         Dim values(10) As String 'Will contain numeric data from reply
 
         '*********************************************************************
@@ -182,14 +182,14 @@ Partial Public Class LPM_Interface
         '*********************************************************************
         If _testModeMenu.Checked() Then
             simulatedValue = _trackBar1.Value
-            If Not _hasFirstChannel Then
+            If Not _usesSecondaryChannel Then
                 _primaryReading = simulatedValue
                 _secondaryReading = 0
-            ElseIf Not _hasSecondChannel Then
+            ElseIf Not _usesPrimaryChannel Then
                 _secondaryReading = simulatedValue
                 _primaryReading = 0
             Else
-                ' With both channels flagged, the secondary is 80% of the slider; a value of 5
+                ' With both channels in use, the secondary is 80% of the slider; a value of 5
                 ' gives 4.
                 _primaryReading = simulatedValue
                 _secondaryReading = simulatedValue * 0.8
@@ -209,11 +209,11 @@ Partial Public Class LPM_Interface
             ' A reply with fewer than two tokens counts as corrupted and is dropped, leaving the
             ' statistics and the plot unchanged for this tick.
             If tokenCount < 2 Then 'Make sure we've received a complete message
-                _messageCount += 1
-                _statusLabel1.Text = rcm.Get("c87019742b212a4c9a60fbb2a8b674e73") & Format(reply.Length, "") & rcm.Get("cd6ece8c33531f631f71681065f21103d") & reply & rcm.Get("cf3c3857d4821d25e7788598b159d5641") & Format(_messageCount, "")
+                _badMessageCount += 1
+                _statusLabel1.Text = rcm.Get("c87019742b212a4c9a60fbb2a8b674e73") & Format(reply.Length, "") & rcm.Get("cd6ece8c33531f631f71681065f21103d") & reply & rcm.Get("cf3c3857d4821d25e7788598b159d5641") & Format(_badMessageCount, "")
                 Exit Sub
             Else
-                _statusLabel1.Text = rcm.Get("ccab31bc5b9fed6f450372de6c818959f") & Format(reply.Length, "") & rcm.Get("cd6ece8c33531f631f71681065f21103d") & reply & rcm.Get("cf3c3857d4821d25e7788598b159d5641") & Format(_messageCount, "")
+                _statusLabel1.Text = rcm.Get("ccab31bc5b9fed6f450372de6c818959f") & Format(reply.Length, "") & rcm.Get("cd6ece8c33531f631f71681065f21103d") & reply & rcm.Get("cf3c3857d4821d25e7788598b159d5641") & Format(_badMessageCount, "")
             End If
             '*********************************************************************
             'Examine the data 
@@ -251,14 +251,14 @@ Partial Public Class LPM_Interface
         End If
 
         UpdatePlot(_primaryReading, _primaryAverage, _primaryMaximum, _secondaryReading, _secondaryAverage, _secondaryMaximum)
-        ' Logging starts with the first positive reading once the chart is ready. After that,
-        ' _isPrintReady keeps it going even through zero readings.
-        If _isRecording AndAlso (Not _isChartReady Or _isPrintReady Or _primaryReading > 0) Then
-            If Not _isPrintReady Then
+        ' Logging starts with the first positive reading when autostart is on. After that,
+        ' _hasLogStarted keeps it going even through zero readings.
+        If _isRecording AndAlso (Not _isLogAutostart Or _hasLogStarted Or _primaryReading > 0) Then
+            If Not _hasLogStarted Then
                 ' Logged times are measured from the first logged sample, not from the start of
                 ' recording.
-                _recordStartTime = _baseValue
-                _isPrintReady = True
+                _recordStartTime = _elapsedSeconds
+                _hasLogStarted = True
             End If
             ' Logs at most once per _loggingIntervalUpDown seconds; with 0.2 s ticks and a value of 1, every
             ' fifth sample is logged. The gap is rounded to the millisecond, since summed ticks
@@ -274,7 +274,7 @@ Partial Public Class LPM_Interface
         ' Elapsed seconds come from counting ticks, not from a clock: each tick adds
         ' Interval/1000, so a 200 ms interval adds 0.2 s. A late or missed tick makes this drift
         ' from real time.
-        _baseValue += _refreshTimer.Interval / 1000
+        _elapsedSeconds += _refreshTimer.Interval / 1000
         ProcessSample()
         ' Blocks the UI thread for 20 ms on every tick.
         Threading.Thread.Sleep(20)  'pause before giving control back to the window manager

@@ -47,10 +47,10 @@ Partial Public Class LPM_Interface
         _logFileNameTextBox.Text = GetSetting(Application.ProductName, ResourceStrings.GetString(2944), ResourceStrings.GetString(5843), ResourceStrings.GetString(5866))
         ' CBool needs Boolean text, so a stored value that is not Boolean text makes this throw.
         ' The default "False" applies only when nothing is stored.
-        _isChartReady = CBool(GetSetting(Application.ProductName, ResourceStrings.GetString(2944), ResourceStrings.GetString(5901), CStr(False)))
+        _isLogAutostart = CBool(GetSetting(Application.ProductName, ResourceStrings.GetString(2944), ResourceStrings.GetString(5901), CStr(False)))
         _BaudRate = GetSetting(Application.ProductName, ResourceStrings.GetString(2944), ResourceStrings.GetString(5916), ResourceStrings.GetString(4515))
         ' The menu check mark mirrors the restored flag.
-        _logAutostartMenu.Checked = _isChartReady
+        _logAutostartMenu.Checked = _isLogAutostart
         ApplySettings()
         _commManager.Parity = ResourceStrings.GetString(5933)
         _commManager.StopBits = ResourceStrings.GetString(5942)
@@ -131,14 +131,14 @@ Partial Public Class LPM_Interface
         _averagePoints.Add(nPoints / 5.0, 0.0)
         _maxPoints.Add(0.0, 0.0)
         _maxPoints.Add(nPoints / 5.0, 0.0)
-        _curve1 = _graphPane.AddCurve(ResourceStrings.GetString(2915), _dataPoints, System.Drawing.Color.Lime, SymbolType.None)
-        _curve1.Line.Width = 2.0F
-        _curve2 = _graphPane.AddCurve(ResourceStrings.GetString(2923), _averagePoints, System.Drawing.Color.Yellow, SymbolType.None)
-        _curve2.Line.Width = 2.0F
-        _curve2.Line.Style = DashStyle.DashDot
-        _curve3 = _graphPane.AddCurve(ResourceStrings.GetString(2930), _maxPoints, System.Drawing.Color.Red, SymbolType.None)
-        _curve3.Line.Width = 2.0F
-        _curve3.Line.Style = DashStyle.DashDotDot
+        _dataCurve = _graphPane.AddCurve(ResourceStrings.GetString(2915), _dataPoints, System.Drawing.Color.Lime, SymbolType.None)
+        _dataCurve.Line.Width = 2.0F
+        _averageCurve = _graphPane.AddCurve(ResourceStrings.GetString(2923), _averagePoints, System.Drawing.Color.Yellow, SymbolType.None)
+        _averageCurve.Line.Width = 2.0F
+        _averageCurve.Line.Style = DashStyle.DashDot
+        _maxCurve = _graphPane.AddCurve(ResourceStrings.GetString(2930), _maxPoints, System.Drawing.Color.Red, SymbolType.None)
+        _maxCurve.Line.Width = 2.0F
+        _maxCurve.Line.Style = DashStyle.DashDotDot
     End Sub
 
     ''' <summary>

@@ -94,12 +94,12 @@ Partial Public Class LPM_Interface
     ''' </summary>
     Dim _commManager As CommMgr = New CommMgr()
     Dim _isInitialized As Boolean = True
-    Dim _baseValue As Double
-    Dim _tagA As Object
-    Dim _tagB As Object
-    Dim _statusText As String
+    Dim _elapsedSeconds As Double
+    Dim _logStream As Object
+    Dim _fileSystem As Object
+    Dim _logFilePath As String
     Dim _isRecording As Boolean = False
-    Dim _isLogging As Boolean = False
+    Dim _isLogFileOpen As Boolean = False
     Dim _recordStartTime As Double
     Dim _lastLogTime As Double
 
@@ -134,8 +134,8 @@ Partial Public Class LPM_Interface
     Dim _channelUnits(1) As String
     Dim _pointIndex As Integer
 
-    Dim _isChartReady As Boolean = False
-    Dim _isPrintReady As Boolean = False
+    Dim _isLogAutostart As Boolean = False
+    Dim _hasLogStarted As Boolean = False
 
 #Region "Graph Variables"
     Private _graphPane As GraphPane
@@ -151,18 +151,18 @@ Partial Public Class LPM_Interface
     Private _auxPoints As New PointPairList()
 
     'Line objects to plot the point pair lists
-    Private _curve1 As LineItem
-    Private _curve2 As LineItem
-    Private _curve3 As LineItem
+    Private _dataCurve As LineItem
+    Private _averageCurve As LineItem
+    Private _maxCurve As LineItem
     Private _curve4 As LineItem
 #End Region
 
-    Dim _hasSecondChannel As Boolean = True
-    Dim _hasFirstChannel As Boolean
-    Dim _messageCount As Integer = 0
+    Dim _usesPrimaryChannel As Boolean = True
+    Dim _usesSecondaryChannel As Boolean
+    Dim _badMessageCount As Integer = 0
     Dim _fullRange As Boolean
-    Dim _channelSelection As Integer
-    Dim _isMeterMode As Boolean
+    Dim _keySequenceIndex As Integer
+    Dim _areToolsVisible As Boolean
 
 
     Public Sub New()
