@@ -25,15 +25,15 @@ Namespace LPM_Interface
         ''' Checks only the menu item whose caption matches the rate, stores the rate in the user's
         ''' settings so it survives restarts, then applies it to the port.
         ''' </summary>
-        Private Sub SetBaudRate(ByVal portSet As String)
+        Private Sub SetBaudRate(ByVal rate As String)
             For Each item As Object In _baudRateMenu.DropDownItems
-                If item.Text = portSet Then
+                If item.Text = rate Then
                     item.Checked = True
                 Else
                     item.Checked = False
                 End If
             Next
-            _BaudRate = portSet
+            _BaudRate = rate
             SaveSetting(Application.ProductName, ResourceStrings.GetString(2944), ResourceStrings.GetString(5916), _BaudRate)
             ' Close the current port, if it is open
             If _commManager.IsOpen Then
@@ -105,7 +105,7 @@ Namespace LPM_Interface
             menuAutoScale.Tag = "autoscale"
             menuAutoScale.Text = "&Auto Scale"
             menuAutoScale.Checked = _fullRange
-            Dim x As Integer = menuStrip.Items.Add(menuAutoScale)
+            menuStrip.Items.Add(menuAutoScale)
 
         End Sub
 
@@ -287,17 +287,17 @@ Namespace LPM_Interface
             Dim totalCounts As Double = 0
             Dim numCounts As Integer = 0
             Dim maxCount As Double = 0
-            Dim count2 As Double
+            Dim reading As Double
 
             For j As Integer = 0 To (Me.nPoints) - 1
-                count2 = (_dataPoints.Item(j)).Y
+                reading = (_dataPoints.Item(j)).Y
                 ' maxCount starts at 0, so the peak shown is never below 0.
-                If (count2 > maxCount) Then
-                    maxCount = count2
+                If (reading > maxCount) Then
+                    maxCount = reading
                 End If
                 ' Zero and negative readings are left out of the average.
-                If (count2 > 0) Then
-                    totalCounts = totalCounts + count2
+                If (reading > 0) Then
+                    totalCounts = totalCounts + reading
                     numCounts = numCounts + 1
                 End If
             Next j

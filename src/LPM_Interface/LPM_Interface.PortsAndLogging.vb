@@ -9,27 +9,27 @@ Partial Public Class LPM_Interface
 	Inherits System.Windows.Forms.Form
 
     Private Sub Update_COM_Ports()
-        Dim inDev As String
+        Dim portName As String
         Dim Found As Boolean
         Dim lastPort As String
         Dim j As Integer
         Dim Selected As String
 
-        Dim nString As ToolStripMenuItem
+        Dim refreshItem As ToolStripMenuItem
 
         ' Update combo box
         Me._commPortMenu.DropDownItems.Clear()
         Me._portCheckedListBox.Items.Clear()
 
-        For Each inDev In My.Computer.Ports.SerialPortNames
+        For Each portName In My.Computer.Ports.SerialPortNames
 
             Found = False
             For j = 0 To Me._portCheckedListBox.Items.Count - 1 Step 1
-                If inDev = Me._portCheckedListBox.Items(j).ToString() Then Found = True
+                If portName = Me._portCheckedListBox.Items(j).ToString() Then Found = True
             Next j
             Select Case Found
                 Case False
-                    Me._portCheckedListBox.Items.Add(inDev)
+                    Me._portCheckedListBox.Items.Add(portName)
             End Select
         Next
 
@@ -39,24 +39,24 @@ Partial Public Class LPM_Interface
 
         For Each Selected In Me._portCheckedListBox.Items
 
-            Dim m_mnu As New ToolStripMenuItem("Static Item", Me._com1Menu.Image, AddressOf Com_Setting_Click)
-            m_mnu.Text = Selected
+            Dim portItem As New ToolStripMenuItem("Static Item", Me._com1Menu.Image, AddressOf Com_Setting_Click)
+            portItem.Text = Selected
             ' Tag keeps only the fourth character of the name, so "COM3" gives "3".
-            m_mnu.Tag = Mid(Selected, 4, 1)
+            portItem.Tag = Mid(Selected, 4, 1)
 
             ' Only the saved port is checked and assigned; if it is absent, the manager keeps its
             ' previous PortName.
             If Selected = lastPort Then
-                m_mnu.Checked = True
+                portItem.Checked = True
                 _commManager.PortName = Selected
             End If
-            Me._commPortMenu.DropDownItems.Add(m_mnu)
+            Me._commPortMenu.DropDownItems.Add(portItem)
         Next
 
-        nString = New ToolStripMenuItem("Static Item", Me._comDummyMenu.Image, AddressOf Refresh_COM_Click)
-        nString.Text = "Refresh..."
-        nString.Visible = False
-        Me._commPortMenu.DropDownItems.Add(nString)
+        refreshItem = New ToolStripMenuItem("Static Item", Me._comDummyMenu.Image, AddressOf Refresh_COM_Click)
+        refreshItem.Text = "Refresh..."
+        refreshItem.Visible = False
+        Me._commPortMenu.DropDownItems.Add(refreshItem)
 
     End Sub
 
@@ -64,8 +64,8 @@ Partial Public Class LPM_Interface
 
         ' Every item, Refresh included, is unchecked first so that only the clicked one ends up
         ' checked.
-        For Each miFont As Object In Me._commPortMenu.DropDownItems
-            miFont.Checked = False
+        For Each item As Object In Me._commPortMenu.DropDownItems
+            item.Checked = False
         Next
 
         sender.Checked = True
@@ -84,21 +84,12 @@ Partial Public Class LPM_Interface
         SaveSetting(Application.ProductName, "PROGRAM_SETTING", "LASTPORT", sender.Text)
 
     End Sub
-    Private Sub TopCom_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles _fileExitMenu.Click
+    Private Sub ExitMenu_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles _fileExitMenu.Click
         Me.Close()
         End
     End Sub
 
-    Private Function OpenCSVFile() As String
-        Dim inDate As Date
-        Dim Ret As String
-
-        inDate = Now
-
-        Ret = ""
-
-        Ret = Me._logFileNameTextBox.Text & ".csv"
-
+    Private Function ShowCSVSaveDialog() As String
         Me._saveFileDialog.Title = "Export As..."
 
         ''Le due istruzioni seguenti estendono i casi
@@ -108,16 +99,16 @@ Partial Public Class LPM_Interface
         Me._saveFileDialog.AddExtension = True
         Me._saveFileDialog.DefaultExt = ".csv"
 
-        Me._saveFileDialog.FileName = Ret
+        Me._saveFileDialog.FileName = Me._logFileNameTextBox.Text & ".csv"
 
         Me._saveFileDialog.OverwritePrompt = True
 
         ' An empty result means cancel, and callers return at once.
         If Me._saveFileDialog.ShowDialog <> DialogResult.OK Then
-            OpenCSVFile = ""
+            ShowCSVSaveDialog = ""
             Exit Function
         End If
-        OpenCSVFile = Me._saveFileDialog.FileName
+        ShowCSVSaveDialog = Me._saveFileDialog.FileName
     End Function
 
 
@@ -147,11 +138,11 @@ Partial Public Class LPM_Interface
     End Sub
 
 
-    Private Sub CSV_Record(ByVal TimeOut As Object, ByVal pInOutT As Object, ByVal pOutT As Object)
+    Private Sub CSV_Record(ByVal elapsedTime As Object, ByVal reading As Object, ByVal secondReading As Object)
         If _isRecording = True Then
             ' Fields are separated by semicolons, and the time has two decimals, so 1.5 becomes
             ' "1.50".
-            _logStream.WriteLine(Format(TimeOut, "0.00") & ";" & Format(pInOutT, "") & ";" & Format(pOutT, ""))
+            _logStream.WriteLine(Format(elapsedTime, "0.00") & ";" & Format(reading, "") & ";" & Format(secondReading, ""))
         End If
     End Sub
 
@@ -160,9 +151,9 @@ Partial Public Class LPM_Interface
         ' The button caption is the recording state, and any caption other than "StartCSV" means
         ' stop.
         If Me._logStartButton.Text = "StartCSV" Then
-            _logFilePath = OpenCSVFile()
+            _logFilePath = ShowCSVSaveDialog()
             If _logFilePath = "" Then Exit Sub
-            ' Setting this text raises LP_Params_Changed, which stores the name for the next start.
+            ' Setting this text raises LogFileName_Changed, which stores the name for the next start.
             Me._logFileNameTextBox.Text = System.IO.Path.GetFileNameWithoutExtension(_logFilePath)
             Call CSV_Record_Start(_logFilePath)
             Me._logStartButton.Text = "StopCsv"
@@ -177,24 +168,24 @@ Partial Public Class LPM_Interface
         End If
     End Sub
 
-    Private Sub LP_Params_Changed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _logFileNameTextBox.TextChanged
+    Private Sub LogFileName_Changed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _logFileNameTextBox.TextChanged
         ' Text changes are ignored while _isInitialized is True.
         If Me._isInitialized Then Exit Sub
 
         If Chart.Visible Then
-            Chart.Filename = CStr(eventSender.Text)
+            Chart.Filename = eventSender.Text
         End If
-        SaveSetting(Application.ProductName, App.Text.ResourceStrings.GetString(2944), App.Text.ResourceStrings.GetString(5843), CStr(eventSender.Text))
+        SaveSetting(Application.ProductName, App.Text.ResourceStrings.GetString(2944), App.Text.ResourceStrings.GetString(5843), eventSender.Text)
     End Sub
 
-    Private Sub ExpandConsoleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _logAutostartMenu.Click
+    Private Sub LogAutostart_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _logAutostartMenu.Click
         _logAutostartMenu.Checked = Not _logAutostartMenu.Checked
         _isLogAutostart = _logAutostartMenu.Checked
         ' The flag is stored as the text "True" or "False".
         SaveSetting(Application.ProductName, App.Text.ResourceStrings.GetString(2944), App.Text.ResourceStrings.GetString(5901), CStr(_isLogAutostart))
     End Sub
 
-    Private Sub ToggleConsole(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _testModeMenu.Click
+    Private Sub TestMode_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _testModeMenu.Click
         _testModeMenu.Checked = Not _testModeMenu.Checked
         If _testModeMenu.Checked Then
             Me._trackBar1.Visible = True
@@ -207,16 +198,16 @@ Partial Public Class LPM_Interface
         End If
     End Sub
 
-    Private Sub OpenImmediate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _graphMenu.Click
+    Private Sub ShowChart_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _graphMenu.Click
         Chart.Show()
     End Sub
 
-    Private Sub OpenFGL_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _fileLoadMenu.Click
-        Dim code As String = ""
-        If Not ShowOpenDialog(code) Then Exit Sub
+    Private Sub FileLoad_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _fileLoadMenu.Click
+        Dim fileName As String = ""
+        If Not ShowOpenDialog(fileName) Then Exit Sub
 
         Chart.Show()
-        Chart.Load_File(code)
+        Chart.Load_File(fileName)
     End Sub
 
     Private Sub Set_Out2m(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _channel1Menu.Click
@@ -246,33 +237,33 @@ Partial Public Class LPM_Interface
         Call ResetGraph()
     End Sub
 
-    Private Sub SerialExport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _fileSaveMenu.Click
+    Private Sub FileSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _fileSaveMenu.Click
 
-        Dim inDateKey As Integer
-        Dim inDoc As Object
-        Dim inFilepath As String = OpenCSVFile()
-        If (inFilepath = "") Then Exit Sub
+        Dim i As Integer
+        Dim stream As Object
+        Dim filePath As String = ShowCSVSaveDialog()
+        If (filePath = "") Then Exit Sub
 
-        Dim inObj As Object
-        inObj = CreateObject("Scripting.FileSystemObject")
+        Dim fso As Object
+        fso = CreateObject("Scripting.FileSystemObject")
 
-        If inObj.FileExists(inFilepath) Then
-            inObj.DeleteFile(inFilepath, True)
+        If fso.FileExists(filePath) Then
+            fso.DeleteFile(filePath, True)
         End If
 
-        inDoc = inObj.OpenTextFile(inFilepath, 2, True)
-        inDoc.WriteLine("Csv file linked with Project " & Me._logFileNameTextBox.Text & vbCrLf & "EXPORTATION STARTED AT TIME " & Format(Now, "General Date"))
+        stream = fso.OpenTextFile(filePath, 2, True)
+        stream.WriteLine("Csv file linked with Project " & Me._logFileNameTextBox.Text & vbCrLf & "EXPORTATION STARTED AT TIME " & Format(Now, "General Date"))
 
         ' Every plotted point is written; the two point lists are paired by index.
-        For inDateKey = 0 To _dataPoints.Count - 1
-            inDoc.WriteLine(Format(_dataPoints.Item(inDateKey).X, "0.00") & ";" & Format(_dataPoints.Item(inDateKey).Y, "") & ";" & Format(_auxPoints.Item(inDateKey).Y, ""))
-        Next inDateKey
+        For i = 0 To _dataPoints.Count - 1
+            stream.WriteLine(Format(_dataPoints.Item(i).X, "0.00") & ";" & Format(_dataPoints.Item(i).Y, "") & ";" & Format(_auxPoints.Item(i).Y, ""))
+        Next i
 
-        inDoc.Close()
+        stream.Close()
 
     End Sub
 
-    Private Sub MenuItemThird_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _commPortMenu.Click
+    Private Sub CommPortMenu_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _commPortMenu.Click
         Call Update_COM_Ports()
     End Sub
 
