@@ -13,12 +13,12 @@ Public Class Chart
     Private m_numPts As Integer
     Private m_graph As GraphPane
     Private firstSeriesPoints As New PointPairList
-    Private mList2 As New PointPairList
-    Private mList3 As New PointPairList
+    Private averagePoints As New PointPairList
+    Private maxPoints As New PointPairList
     Private secondSeriesPoints As New PointPairList
-    Private mCurve1 As LineItem
-    Private mCurve2 As LineItem
-    Private mCurve3 As LineItem
+    Private powerCurve As LineItem
+    Private averageCurve As LineItem
+    Private maxCurve As LineItem
     Private mCurve4 As LineItem
     Private mAvg As TextObj
     Private mMax As TextObj
@@ -33,7 +33,7 @@ Public Class Chart
 
     Public Sub New()
         InitializeComponent()
-        AddHandler GraphControl.PointValueEvent, AddressOf zg1_PointValueEvent
+        AddHandler GraphControl.PointValueEvent, AddressOf GraphControl_PointValueEvent
     End Sub
 
 #End Region
@@ -132,32 +132,32 @@ Public Class Chart
             secondSeriesPoints.Add(xx / 5, xx)
         Next xx
 
-        ' The AVG and MAX lists must hold exactly two points, because ResetChart and zg1_ZoomEvent
-        ' index points 0 and 1 directly.
-        mList2.Add(0, 0)
-        mList2.Add(m_numPts / 5, 0)
+        ' The AVG and MAX lists must hold exactly two points, because ResetChart and
+        ' GraphControl_ZoomEvent index points 0 and 1 directly.
+        averagePoints.Add(0, 0)
+        averagePoints.Add(m_numPts / 5, 0)
 
-        mList3.Add(0, 0)
-        mList3.Add(m_numPts / 5, 0)
+        maxPoints.Add(0, 0)
+        maxPoints.Add(m_numPts / 5, 0)
 
-        mCurve1 = m_graph.AddCurve("Power (uW)", firstSeriesPoints, Color.Lime, SymbolType.None)
-
-        ' Set the line characteristics of this curve
-        mCurve1.Line.Width = 2
-        mCurve1.Line.SmoothTension = 0.5F
-        mCurve1.Line.IsSmooth = False
-
-        mCurve2 = m_graph.AddCurve("AVG", mList2, Color.Yellow, SymbolType.None)
+        powerCurve = m_graph.AddCurve("Power (uW)", firstSeriesPoints, Color.Lime, SymbolType.None)
 
         ' Set the line characteristics of this curve
-        mCurve2.Line.Width = 2
-        mCurve2.Line.Style = Drawing2D.DashStyle.DashDot
+        powerCurve.Line.Width = 2
+        powerCurve.Line.SmoothTension = 0.5F
+        powerCurve.Line.IsSmooth = False
 
-        mCurve3 = m_graph.AddCurve("MAX", mList3, Color.Red, SymbolType.None)
+        averageCurve = m_graph.AddCurve("AVG", averagePoints, Color.Yellow, SymbolType.None)
 
         ' Set the line characteristics of this curve
-        mCurve3.Line.Width = 2
-        mCurve3.Line.Style = Drawing2D.DashStyle.DashDotDot
+        averageCurve.Line.Width = 2
+        averageCurve.Line.Style = Drawing2D.DashStyle.DashDot
+
+        maxCurve = m_graph.AddCurve("MAX", maxPoints, Color.Red, SymbolType.None)
+
+        ' Set the line characteristics of this curve
+        maxCurve.Line.Width = 2
+        maxCurve.Line.Style = Drawing2D.DashStyle.DashDotDot
         mAvg = New TextObj("000.000", 0, 0)
         mMax = New TextObj("000.000", 0, 0)
 
@@ -182,13 +182,13 @@ Public Class Chart
         m_graph.Margin.Right = 12.0
         m_graph.Legend.FontSpec.Size = 9
 
-        ' SetLegendLocation and SetColorScheme use mAvg, mMax and mCurve2, so they must run after
-        ' those are created above.
+        ' SetLegendLocation and SetColorScheme use mAvg, mMax and averageCurve, so they must run
+        ' after those are created above.
         SetLegendLocation(GetSetting(Application.ProductName, "Startup Modes", Me.Name & " Legend Location", "BR"))
         SetColorScheme(GetSetting(Application.ProductName, "Startup Modes", Me.Name & " Color Scheme", "White"))
     End Sub
 
-    Private Sub SetColorScheme(ByVal option1 As String)
+    Private Sub SetColorScheme(ByVal scheme As String)
         Dim mAvgFontSpec, mMaxFontSpec As FontSpec
 
         ' ZedGraph font specs are copied before they are changed, and the copies are assigned back
@@ -219,7 +219,7 @@ Public Class Chart
         ' The cases must match the Black and White menu Tags and the saved "Color Scheme" value.
         ' Any other string leaves the axis, tic and grid colors at Color.Empty and leaves both
         ' check marks as they were.
-        Select Case option1
+        Select Case scheme
             Case "Black"
                 BackColorWhite.Checked = False
                 BackColorBlack.Checked = True
@@ -231,7 +231,7 @@ Public Class Chart
                 majorGridColor = Color.FromArgb(64, 64, 64)
                 minorGridColor = Color.FromArgb(32, 32, 32)
 
-                mCurve2.Color = Color.Yellow
+                averageCurve.Color = Color.Yellow
                 mAvgFontSpec.FontColor = Color.Yellow
                 mMaxFontSpec.FontColor = Color.Red
                 m_graph.Legend.Border.Color = Color.FromArgb(80, 80, 80)
@@ -250,7 +250,7 @@ Public Class Chart
                 majorGridColor = Color.FromArgb(200, 200, 200)
                 minorGridColor = Color.FromArgb(208, 208, 208)
 
-                mCurve2.Color = Color.Blue
+                averageCurve.Color = Color.Blue
                 mAvgFontSpec.FontColor = Color.Blue
                 mMaxFontSpec.FontColor = Color.Red
                 m_graph.Legend.Border.Color = Color.DarkGray
@@ -309,15 +309,15 @@ Public Class Chart
             secondSeriesPoints(xx).Y = 0
         Next xx
 
-        mList2(0).X = 0
-        mList2(0).Y = 0
-        mList2(1).X = (m_numPts / 5)
-        mList2(1).Y = 0
+        averagePoints(0).X = 0
+        averagePoints(0).Y = 0
+        averagePoints(1).X = (m_numPts / 5)
+        averagePoints(1).Y = 0
 
-        mList3(0).X = 0
-        mList3(0).Y = 0
-        mList3(1).X = (m_numPts / 5)
-        mList3(1).Y = 0
+        maxPoints(0).X = 0
+        maxPoints(0).Y = 0
+        maxPoints(1).X = (m_numPts / 5)
+        maxPoints(1).Y = 0
 
         mAvg.IsVisible = False
         mMax.IsVisible = False
@@ -352,46 +352,46 @@ Public Class Chart
     End Sub
 
 #Region "Plotting"
-    Public Sub PlotmW(ByVal List1 As PointPairList)
+    Public Sub PlotmW(ByVal points As PointPairList)
 
         Dim i As Integer
 
-        ' List1 must hold at least one point; m_numPts becomes the last index here, not the count.
-        m_numPts = List1.Count - 1
+        ' The list must hold at least one point; m_numPts becomes the last index here, not the count.
+        m_numPts = points.Count - 1
 
         firstSeriesPoints.Clear()
         For i = 0 To m_numPts
-            firstSeriesPoints.Add(List1(i))
+            firstSeriesPoints.Add(points(i))
         Next i
 
         ' Adjust the X axis scale
-        m_graph.XAxis.Scale.Min = List1(0).X
-        m_graph.XAxis.Scale.Max = List1(m_numPts).X
+        m_graph.XAxis.Scale.Min = points(0).X
+        m_graph.XAxis.Scale.Max = points(m_numPts).X
 
     End Sub
 
-    Public Sub PlotAvg(ByVal List2 As PointPairList)
+    Public Sub PlotAvg(ByVal points As PointPairList)
         Dim i As Integer
 
-        mList2.Clear()
-        For i = 0 To List2.Count - 1
-            mList2.Add(List2(i))
+        averagePoints.Clear()
+        For i = 0 To points.Count - 1
+            averagePoints.Add(points(i))
         Next i
 
         ' The label shows the Y of the first point only.
-        SetAvgText(List2(0).Y)
+        SetAvgText(points(0).Y)
         mAvg.IsVisible = True
     End Sub
 
-    Public Sub PlotMax(List3 As PointPairList)
+    Public Sub PlotMax(points As PointPairList)
         Dim i As Integer
 
-        mList3.Clear()
-        For i = 0 To List3.Count - 1
-            mList3.Add(List3(i))
+        maxPoints.Clear()
+        For i = 0 To points.Count - 1
+            maxPoints.Add(points(i))
         Next i
 
-        SetMaxText(List3(0).Y)
+        SetMaxText(points(0).Y)
         mMax.IsVisible = True
     End Sub
 
@@ -406,8 +406,8 @@ Public Class Chart
         m_graph.XAxis.Scale.Max = firstSeriesPoints(m_numPts).X
 
         ' Keeps at least 0 to 10 on the Y axis for small readings and lets ZedGraph autoscale once
-        ' the MAX line reaches 10. mList3 must not be empty.
-        If (mList3(0).Y < 10) Then
+        ' the MAX line reaches 10. maxPoints must not be empty.
+        If (maxPoints(0).Y < 10) Then
             m_graph.YAxis.Scale.Max = 10
         Else
             m_graph.YAxis.Scale.MaxAuto = True
@@ -453,13 +453,13 @@ Public Class Chart
         ' This subroutine reads in a data file and plots it
 
         Dim fi As FileInfo
-        Dim tmp As String
-        Dim Arr(0 To 10) As String
+        Dim line As String
+        Dim parts(0 To 10) As String
         Dim FSO As Object
-        Dim colCount As Integer
+        Dim rowCount As Integer
         Dim srcFile As Object
 
-        Dim xValue As Double
+        Dim power As Double
 
         ' In OpenTextFile, mode 1 means read-only and True means a missing file is created empty.
         FSO = CreateObject("Scripting.FileSystemObject")
@@ -477,14 +477,14 @@ Public Class Chart
         ' skipped the same way in both passes, so the two counts agree.
         Do Until srcFile.atendofstream
 
-            tmp = srcFile.readline
+            line = srcFile.readline
 
             ' parse csv & strip out comma incase thousands separator
-            If TextCodec.SplitTokens(tmp, Arr) > 1 Then
-                ' Arr(1) is the time, Arr(2) the power for the plotted series and Arr(3) the
+            If TextCodec.SplitTokens(line, parts) > 1 Then
+                ' parts(1) is the time, parts(2) the power for the plotted series and parts(3) the
                 ' second series. Val reads only the leading number and always uses a period as the
                 ' decimal point.
-                If IsNumeric(Arr(1)) Then   'test if entry is numerical or String
+                If IsNumeric(parts(1)) Then   'test if entry is numerical or String
                     m_numPts = m_numPts + 1
                 End If
             End If
@@ -501,11 +501,11 @@ Public Class Chart
         firstSeriesPoints.Clear()
         ' Clearing all four lists first means a new file never keeps points from the one before.
         ' The AVG and MAX lists are rebuilt with exactly two points below.
-        mList2.Clear()
-        mList3.Clear()
+        averagePoints.Clear()
+        maxPoints.Clear()
         secondSeriesPoints.Clear()
 
-        colCount = 0
+        rowCount = 0
 
         ' reopen the file...
         srcFile = FSO.OpenTextFile(fname, 1, True)
@@ -513,14 +513,14 @@ Public Class Chart
         ' Read in the data...
         Do Until srcFile.atendofstream
 
-            tmp = srcFile.readline
+            line = srcFile.readline
 
             ' parse csv & strip out comma incase thousands separator
-            If TextCodec.SplitTokens(tmp, Arr) > 1 Then
-                If IsNumeric(Arr(1)) Then   'test if entry is numerical or String
-                    firstSeriesPoints.Add(Val(Arr(1)), Val(Arr(2)))
-                    secondSeriesPoints.Add(Val(Arr(1)), Val(Arr(3)))
-                    colCount = colCount + 1
+            If TextCodec.SplitTokens(line, parts) > 1 Then
+                If IsNumeric(parts(1)) Then   'test if entry is numerical or String
+                    firstSeriesPoints.Add(Val(parts(1)), Val(parts(2)))
+                    secondSeriesPoints.Add(Val(parts(1)), Val(parts(3)))
+                    rowCount = rowCount + 1
                 End If
             End If
 
@@ -530,56 +530,56 @@ Public Class Chart
         srcFile.Close()
 
         ' Compute the average power and the max power from the data
-        Dim tmp1, nmax As Double
-        Dim nsum, tmp2 As Integer
-        Dim pavg As Double
+        Dim powerSum, maxPower As Double
+        Dim powerCount, i As Integer
+        Dim avgPower As Double
 
         ' make sure the power array is populated for this record...
-        tmp1 = 0
-        ' Only positive readings are summed and counted. For readings 3.2, 0 and 5.6, nmax = 5.6,
-        ' tmp1 = 8.8, nsum = 2 and pavg = 4.4.
-        nmax = 0
-        nsum = 0
+        powerSum = 0
+        ' Only positive readings are summed and counted. For readings 3.2, 0 and 5.6, maxPower =
+        ' 5.6, powerSum = 8.8, powerCount = 2 and avgPower = 4.4.
+        maxPower = 0
+        powerCount = 0
 
-        For tmp2 = 0 To m_numPts - 1
+        For i = 0 To m_numPts - 1
 
             ' get the power measurement
-            xValue = firstSeriesPoints(tmp2).Y
+            power = firstSeriesPoints(i).Y
 
             ' update the max power
-            If (xValue > nmax) Then nmax = xValue
+            If (power > maxPower) Then maxPower = power
 
             ' and sum for the average
-            If (xValue > 0) Then
-                tmp1 = tmp1 + xValue
-                nsum = nsum + 1
+            If (power > 0) Then
+                powerSum = powerSum + power
+                powerCount = powerCount + 1
             End If
 
-        Next tmp2
+        Next i
 
         ' calculate the average power
-        pavg = tmp1 / Math.Max(nsum, 1)
+        avgPower = powerSum / Math.Max(powerCount, 1)
 
         ' add the values to a series
-        mList2.Add(firstSeriesPoints(0).X, pavg)
+        averagePoints.Add(firstSeriesPoints(0).X, avgPower)
         ' After the counting pass m_numPts is the row count, so m_numPts - 1 is the last point.
-        mList2.Add(firstSeriesPoints(m_numPts - 1).X, pavg)
+        averagePoints.Add(firstSeriesPoints(m_numPts - 1).X, avgPower)
 
         ' show the average power in the TextObj
-        SetAvgText(mList2(0).Y)
+        SetAvgText(averagePoints(0).Y)
         mAvg.IsVisible = True
 
         ' add the maximum power to a series
-        mList3.Add(firstSeriesPoints(0).X, nmax)
-        mList3.Add(firstSeriesPoints(m_numPts - 1).X, nmax)
+        maxPoints.Add(firstSeriesPoints(0).X, maxPower)
+        maxPoints.Add(firstSeriesPoints(m_numPts - 1).X, maxPower)
 
         ' show the maximum power in the TextObj
-        SetMaxText(mList3(0).Y)
+        SetMaxText(maxPoints(0).Y)
         mMax.IsVisible = True
 
         ' show the average power in the textbox
-        SetAvgText(pavg)
-        SetMaxText(nmax)
+        SetAvgText(avgPower)
+        SetMaxText(maxPower)
 
         ' Adjust the X axis scale
         m_graph.XAxis.Scale.Min = firstSeriesPoints(0).X
@@ -649,9 +649,6 @@ Public Class Chart
         originalClientWidth = Me.ClientRectangle.Width
         originalClientHeight = Me.ClientRectangle.Height
 
-        ' Initialize the Print Parameters...
-        Dim PrintPages(0 To 1) As String
-
         ' Initialize the chart display...
         InitChart()
         ResetChart()
@@ -685,12 +682,12 @@ Public Class Chart
 
     End Sub
 
-    Private Sub PrintDocument1_QueryPageSettings(ByVal sender As Object, ByVal e As System.Drawing.Printing.QueryPageSettingsEventArgs) Handles PrintDoc.QueryPageSettings
+    Private Sub PrintDoc_QueryPageSettings(ByVal sender As Object, ByVal e As System.Drawing.Printing.QueryPageSettingsEventArgs) Handles PrintDoc.QueryPageSettings
         ' This runs for every page and overrides a portrait choice made in Page Setup.
         e.PageSettings.Landscape = True
     End Sub
 
-    Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDoc.PrintPage
+    Private Sub PrintDoc_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDoc.PrintPage
         Dim bm As Bitmap
         Dim rect As Rectangle
         Dim rect2 As Rectangle
@@ -737,7 +734,7 @@ Public Class Chart
 
         Catch ex As Exception
 
-            Dim result As DialogResult = MessageBox.Show(ex.Message)
+            MessageBox.Show(ex.Message)
 
         End Try
 
@@ -776,14 +773,14 @@ Public Class Chart
         GraphControl.Invalidate()
     End Sub
 
-    Private Sub SetLegendLocation(ByVal option1 As String)
+    Private Sub SetLegendLocation(ByVal position As String)
 
         m_graph.Legend.Position = LegendPos.Float
 
         ' The cases must match the menu Tags and the saved "Legend Location" value. Any other
         ' string leaves the legend floating at its previous location. Y is a fraction of the chart
         ' height, so 0.01 is near the top and 0.98 near the bottom.
-        Select Case option1
+        Select Case position
             Case "TL"
                 m_graph.Legend.Location = New Location(0, 0.01, CoordType.XScaleYChartFraction, AlignH.Left, AlignV.Top)
             Case "TR"
@@ -800,28 +797,28 @@ Public Class Chart
     Private Sub OptionsLegend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LegendTopLeft.Click, LegendTopRight.Click, LegendBottomLeft.Click, LegendBottomRight.Click
         ' sender.Tag is read late-bound; the same tag is applied and then saved for the next
         ' start.
-        SetLegendLocation(CType(sender.Tag, String))
+        SetLegendLocation(sender.Tag)
 
-        SaveSetting(Application.ProductName, "Startup Modes", Me.Name & " Legend Location", CType(sender.Tag, String))
+        SaveSetting(Application.ProductName, "Startup Modes", Me.Name & " Legend Location", sender.Tag)
 
     End Sub
 
     Private Sub OptionBCBlack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackColorBlack.Click
-        SetColorScheme(CType(sender.Tag, String))
+        SetColorScheme(sender.Tag)
 
-        SaveSetting(Application.ProductName, "Startup Modes", Me.Name & " Color Scheme", CType(sender.Tag, String))
+        SaveSetting(Application.ProductName, "Startup Modes", Me.Name & " Color Scheme", sender.Tag)
     End Sub
 
     Private Sub OptionBCWhite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackColorWhite.Click
-        SetColorScheme(CType(sender.Tag, String))
+        SetColorScheme(sender.Tag)
 
-        SaveSetting(Application.ProductName, "Startup Modes", Me.Name & " Color Scheme", CType(sender.Tag, String))
+        SaveSetting(Application.ProductName, "Startup Modes", Me.Name & " Color Scheme", sender.Tag)
     End Sub
 
 
 #Region "Context Menu"
 
-    Private Sub ZedGraphControl1_ContextMenuBuilder(ByVal control As ZedGraph.ZedGraphControl, ByVal menuStrip As System.Windows.Forms.ContextMenuStrip, ByVal mousePt As System.Drawing.Point, ByVal objState As ZedGraph.ZedGraphControl.ContextMenuObjectState) Handles GraphControl.ContextMenuBuilder
+    Private Sub GraphControl_ContextMenuBuilder(ByVal control As ZedGraph.ZedGraphControl, ByVal menuStrip As System.Windows.Forms.ContextMenuStrip, ByVal mousePt As System.Drawing.Point, ByVal objState As ZedGraph.ZedGraphControl.ContextMenuObjectState) Handles GraphControl.ContextMenuBuilder
 
         ' Hide Menu Options which are already dealt with.
         Dim menuItem As ToolStripMenuItem
@@ -859,13 +856,13 @@ Public Class Chart
         Next menuItem
 
         ' - Print Preview Option
-        Dim miPageSetup As System.Windows.Forms.ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem("Print Preview", PrintPreviewMenu.Image, New System.EventHandler(AddressOf ContextMenuPageSetup))
-        miPageSetup.Name = "Print Preview"
-        miPageSetup.Tag = "print_preview"
-        miPageSetup.Text = "Print Preview..."
+        Dim miPrintPreview As System.Windows.Forms.ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem("Print Preview", PrintPreviewMenu.Image, New System.EventHandler(AddressOf ContextMenuPrintPreview))
+        miPrintPreview.Name = "Print Preview"
+        miPrintPreview.Tag = "print_preview"
+        miPrintPreview.Text = "Print Preview..."
         ' The inserts at 4 to 7 assume the default menu already has at least four items; Insert
         ' past the item count throws.
-        menuStrip.Items.Insert(4, miPageSetup)
+        menuStrip.Items.Insert(4, miPrintPreview)
 
         ' Print Option
         Dim miPrint As System.Windows.Forms.ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem("Print", PrintPreviewMenu.Image, New System.EventHandler(AddressOf ContextMenuPrint))
@@ -965,7 +962,7 @@ Public Class Chart
 
             Catch ex As Exception
 
-                Dim result As DialogResult = MessageBox.Show(ex.Message)
+                MessageBox.Show(ex.Message)
 
             End Try
         End If
@@ -985,7 +982,7 @@ Public Class Chart
 
             Catch ex As Exception
 
-                Dim result As DialogResult = MessageBox.Show(ex.Message)
+                MessageBox.Show(ex.Message)
 
             End Try
 
@@ -997,7 +994,7 @@ Public Class Chart
 
     End Sub
 
-    Private Sub zg1_ZoomEvent(ByVal sender As ZedGraph.ZedGraphControl, ByVal oldState As ZedGraph.ZoomState, ByVal newState As ZedGraph.ZoomState) Handles GraphControl.ZoomEvent
+    Private Sub GraphControl_ZoomEvent(ByVal sender As ZedGraph.ZedGraphControl, ByVal oldState As ZedGraph.ZoomState, ByVal newState As ZedGraph.ZoomState) Handles GraphControl.ZoomEvent
         Dim xMin As Double
         Dim xMax As Double
 
@@ -1010,14 +1007,10 @@ Public Class Chart
         ' ALLOWS ZED GRAPH TO REPLOT AND KEEP TWO CURVES
         ' X IS INDEPENDENT VAR IN ZED GRAPH
 
-        mCurve2(0).X = xMin
-        mCurve2(1).X = xMax
-        mCurve3(0).X = xMin
-        mCurve3(1).X = xMax
-
-        Dim loc As Location = mAvg.Location
-
-        Dim Top As Single = m_graph.Chart.Rect.Top
+        averageCurve(0).X = xMin
+        averageCurve(1).X = xMax
+        maxCurve(0).X = xMin
+        maxCurve(1).X = xMax
 
         ' REFRESH GRAPH
         GraphControl.Invalidate()
@@ -1027,12 +1020,12 @@ Public Class Chart
     ''' <summary>
     ''' The text shown for point iPt of a curve: its time and its power, in the axes' units.
     ''' </summary>
-    Private Function zg1_PointValueEvent(ByVal sender As ZedGraph.ZedGraphControl, ByVal pane As ZedGraph.GraphPane, ByVal curve As ZedGraph.CurveItem, ByVal iPt As Integer) As String
+    Private Function GraphControl_PointValueEvent(ByVal sender As ZedGraph.ZedGraphControl, ByVal pane As ZedGraph.GraphPane, ByVal curve As ZedGraph.CurveItem, ByVal iPt As Integer) As String
         Dim pt As PointPair = curve(iPt)
         Return Format(pt.X, "0.00") & " min, " & Format(pt.Y, "#,##0.000") & " uW"
     End Function
 
-    Private Sub ContextMenuPageSetup(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ContextMenuPrintPreview(ByVal sender As System.Object, ByVal e As System.EventArgs)
         DoPrintPreview()
     End Sub
 
