@@ -16,16 +16,15 @@ Public Class About
     End Sub
 
     Private Sub Email2Link_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles Email2Link.LinkClicked
-        ' Returns Nothing when an already running mail client takes the request.
-        Dim proc As System.Diagnostics.Process = System.Diagnostics.Process.Start("mailto:support@laser-station.example")
+        System.Diagnostics.Process.Start("mailto:support@laser-station.example")
     End Sub
 
     Private Sub Email3Link_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles Email3Link.LinkClicked
-        Dim proc As System.Diagnostics.Process = System.Diagnostics.Process.Start("mailto:team@laser-station.example")
+        System.Diagnostics.Process.Start("mailto:team@laser-station.example")
     End Sub
 
     Private Sub NplotLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles NplotLink.LinkClicked
-        Dim proc As System.Diagnostics.Process = System.Diagnostics.Process.Start("www.codeproject.com")
+        System.Diagnostics.Process.Start("www.codeproject.com")
     End Sub
 End Class
 End Namespace

@@ -20,8 +20,8 @@ Public Class CommMgr
     ''' <summary>
     ''' In GetData a CR marks the start of a reading and an LF marks its end.
     ''' </summary>
-    Private msgReceived As Char = CChar(Microsoft.VisualBasic.vbCr)
-    Private msgSent As Char = CChar(Microsoft.VisualBasic.vbLf)
+    Private msgStart As Char = CChar(Microsoft.VisualBasic.vbCr)
+    Private msgEnd As Char = CChar(Microsoft.VisualBasic.vbLf)
 
 #Region "Construction/Destruction"
     Sub New(ByVal baud As String, ByVal par As String, ByVal sBits As String, ByVal dBits As String, ByVal name As String)
@@ -174,13 +174,13 @@ Public Class CommMgr
         '   and remove from the buffer
         ' 
         SyncLock MsgLock
-            mStop = InStrRev(MsgBuff, msgSent)
+            mStop = InStrRev(MsgBuff, msgEnd)
             If mStop = 0 Then Return NewMsg
             ' InStrRev is 1-based, so this takes everything before the last LF. For "x" & CR & "12.5"
             ' & LF, mStop is 7 and mDiff is the first 6 characters.
             mDiff = MsgBuff.Substring(0, mStop - 1)
 
-            mStart = InStrRev(mDiff, msgReceived)
+            mStart = InStrRev(mDiff, msgStart)
             If mStart = 0 Then Return NewMsg
 
             ' mStart is 1-based, so Substring(mStart) starts just after the CR. In the example, mStart
@@ -220,8 +220,8 @@ Public Class CommMgr
             End If
 
             ' Set the port's settings
-            _comPort.BaudRate = CType(Integer.Parse(_baudRate), Integer)
-            _comPort.DataBits = CType(Integer.Parse(_dataBits), Integer)
+            _comPort.BaudRate = Integer.Parse(_baudRate)
+            _comPort.DataBits = Integer.Parse(_dataBits)
             ' Enum.Parse takes names such as those listed by SetStopBitValues and SetParityValues.
             _comPort.StopBits = CType([Enum].Parse(GetType(System.IO.Ports.StopBits), _stopBits), System.IO.Ports.StopBits)
             _comPort.Parity = CType([Enum].Parse(GetType(System.IO.Ports.Parity), _parity), System.IO.Ports.Parity)
@@ -266,26 +266,23 @@ Public Class CommMgr
     ''' obj must be a ComboBox. Items are appended without clearing, so repeat calls add duplicates.
     ''' </summary>
     Public Sub SetParityValues(ByVal obj As Object)
-        Dim i As Integer
         Dim str As String
         For Each str In [System].Enum.GetNames(GetType(System.IO.Ports.Parity))
-            i = CType(obj, ComboBox).Items.Add(str)
+            CType(obj, ComboBox).Items.Add(str)
         Next
     End Sub
 
     Public Sub SetStopBitValues(ByVal obj As Object)
-        Dim i As Integer
         Dim str As String
         For Each str In [System].Enum.GetNames(GetType(System.IO.Ports.StopBits))
-            i = CType(obj, ComboBox).Items.Add(str)
+            CType(obj, ComboBox).Items.Add(str)
         Next
     End Sub
 
     Public Sub SetPortNameValues(ByVal obj As Object)
-        Dim i As Integer
         Dim str As String
         For Each str In SerialPort.GetPortNames()
-            i = CType(obj, ComboBox).Items.Add(str)
+            CType(obj, ComboBox).Items.Add(str)
         Next
     End Sub
 #End Region
@@ -308,7 +305,6 @@ Public Class CommMgr
                 ' drops its first 904.
                 If brl > 4096 Then
                     MsgBuff = MsgBuff.Substring(brl - 4096)
-                    brl = MsgBuff.Length()
                 End If
             End SyncLock
         Catch exc As Exception
