@@ -260,9 +260,9 @@ Partial Public Class LPM_Interface
                 _recordStartTime = _elapsedSeconds
                 _hasLogStarted = True
             End If
-            ' Logs at most once per _loggingIntervalUpDown seconds; with 0.2 s ticks and a value of 1, every
-            ' fifth sample is logged. The gap is rounded to the millisecond, since summed ticks
-            ' drift (ten 0.2 s ticks give 1.9999999999999998).
+            ' Logs at most once per _loggingIntervalUpDown seconds; with 0.2 s ticks and a value of
+            ' 1, every fifth sample is logged. The gap is rounded to the millisecond, since summed
+            ' ticks drift (ten 0.2 s ticks give 1.9999999999999998).
             If Math.Round(currentTime - _lastLogTime, 3) >= _loggingIntervalUpDown.Value Then
                 CSV_Record(currentTime - _recordStartTime, _primaryReading, 0)
                 _lastLogTime = currentTime
